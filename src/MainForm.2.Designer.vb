@@ -1,0 +1,49 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents DebugToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StartDebugToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContinuerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetBreakpointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NouvelleAdresseDessassemblageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DéplierLaPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DebugAvancéToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatus_A As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatus_B As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatus_K7 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TraceDesCommandesUPD765ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TraceToolStripMenuSN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuSauveDump As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RestitutionDumpMémoireToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ChargementBinaireToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuSaisie As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuCollerTexte As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CompilationZ80ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuMEA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents IntToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertisseurAudioVidéoMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilitaireHMD312ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBoxFiltre As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuHelpSN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TousToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RienToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VCOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SLFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OneShotToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OutputToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AttackDecayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NoiseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
