@@ -496,7 +496,7 @@ Public Module Arduino
                     Dim strg As String = Directory & Local_Dir
                     fichier(Pointeur) = Microsoft.VisualBasic.Right(fichier(Pointeur), fichier(Pointeur).Length - strg.Length)
                     ' efface le premier "\"
-                    If Microsoft.VisualBasic.Left(fichier(Pointeur), 1) = "\" Then fichier(Pointeur) = Microsoft.VisualBasic.Right(fichier(Pointeur), fichier(Pointeur).Length - 1)
+                    If Microsoft.VisualBasic.Left(fichier(Pointeur), 1) = "\" Or Microsoft.VisualBasic.Left(fichier(Pointeur), 1) = "/" Then fichier(Pointeur) = Microsoft.VisualBasic.Right(fichier(Pointeur), fichier(Pointeur).Length - 1)
                     ' test si c'est un fichier film
                     If PVideo Then
                         If UCase(Microsoft.VisualBasic.Right(fichier(Pointeur), Param_Fonction(1).Length)) <> UCase(Param_Fonction(1)) Then
@@ -1106,12 +1106,12 @@ Public Module Arduino
     End Function
 
     ''' <summary>
-    ''' Builds Directory &amp; Local_Dir &amp; "\" &amp; Nom, for example "SD/" &amp; "/GAMES/"
-    ''' &amp; "\" &amp; "B3X". A path that leaves the SD root throws IOException, which every
+    ''' Builds Directory &amp; Local_Dir &amp; "/" &amp; Nom, for example "SD/" &amp; "/GAMES/"
+    ''' &amp; "/" &amp; "B3X". A path that leaves the SD root throws IOException, which every
     ''' caller's Catch reports like a missing file.
     ''' </summary>
     Private Function Chemin_SD(ByVal Nom As String) As String
-        Dim chemin As String = Directory & Local_Dir & "\" & Nom
+        Dim chemin As String = Directory & Local_Dir & "/" & Nom
         If Not Dans_SD(chemin) Then Throw New System.IO.IOException()
         Return chemin
     End Function

@@ -684,8 +684,8 @@ Public Class Convertisseur
 
             CommandL = CommandL & Chr(34) & CheminListBMP & "/img%05d.bmp" & Chr(34)
 
-            ' With Wait True and cmd /K, this call returns only once the console window is closed.
-            Shell("C:\Windows\System32\cmd.exe /K " & CheminFFMPEG & " " & CommandL, AppWinStyle.NormalFocus, True)
+            ' Returns once ffmpeg has cut the film into frames.
+            Process.Start(CheminFFMPEG, CommandL).WaitForExit()
         End If
     End Sub
 

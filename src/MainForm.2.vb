@@ -9,7 +9,6 @@ Imports System.Drawing.Imaging
 Imports SharpDX.DirectSound
 Imports System.Runtime.InteropServices
 Imports SharpDX.Multimedia
-Imports SharpDX
 
 Partial Public Class MainForm
 
@@ -49,8 +48,8 @@ Partial Public Class MainForm
     Dim Petite_Fenetre_W As Integer = 765
 
     Dim Taille As Integer = 2
-    Dim Choix As Integer = 5
-    Dim m_Action As Integer = 0
+    Public Choix As Integer = 5
+    Public m_Action As Integer = 0
     Dim Joy_Select As Integer = 0
 
     Dim frameCount As Integer = 0
@@ -63,7 +62,7 @@ Partial Public Class MainForm
     Dim Armed_NMI As Boolean = False
     Dim NMI_Decale As Boolean = False
 
-    Dim Bit_Son As Boolean = False
+    Public Bit_Son As Boolean = False
     Dim Had_Focus As Boolean = True
     Dim AdresseBaseDump As Integer = 0
 
@@ -81,7 +80,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' 176400 is four times 44100.
     ''' </summary>
-    Dim SampleRate As Integer = 176400
+    Public SampleRate As Integer = 176400
     Dim Saisie(0) As Byte
     Dim Saisie_EC As Boolean = False
     Dim Speed_Text As Integer = 2
@@ -92,6 +91,8 @@ Partial Public Class MainForm
         Dim code_PC_1 As Integer
         Dim code_PC_2 As Integer
         Dim Maj_autorise As Boolean
+        Dim Touche_Hector As String
+        Dim Gauche, Haut, Droit, bas As Integer
     End Structure
 
 
@@ -99,20 +100,20 @@ Partial Public Class MainForm
     ''' Bounds are inclusive, giving a 13 by 7 grid of 91 keys that is read and written whole as
     ''' keyboard.ini.
     ''' </summary>
-    Dim Key(12, 6) As Touche
+    Public Key(12, 6) As Touche
 
-    Dim Taille_Microcode As Integer = 0
+    Public Taille_Microcode As Integer = 0
 
-    Dim Filtre_Prof As Integer = 9
+    Public Filtre_Prof As Integer = 9
     ''' <summary>
     ''' Arrays declared with (Filtre_Prof) have Filtre_Prof+1 elements, here 10, with indexes 0 to
     ''' 9.
     ''' </summary>
-    Dim h(Filtre_Prof) As Integer
+    Public h(Filtre_Prof) As Integer
     Dim Echant_Fltr(Filtre_Prof) As Integer
 
-    Dim Debug_SN As Boolean = False
-    Dim Debug_AY As Boolean = False
+    Public Debug_SN As Boolean = False
+    Public Debug_AY As Boolean = False
     Dim Old_Status_Play As Boolean = False
 
     Public Sub New()
@@ -474,13 +475,11 @@ Partial Public Class MainForm
         My.Settings.Save()
 
         Dim FileIO As New Microsoft.VisualBasic.FileIO.FileSystem
-        Son(False)
+        __Son(False)
 
         Dim fnum As Integer = FreeFile()
         Dim exist As Boolean = IO.File.Exists("keyboard.ini")
-        ' Windows file names ignore case, so this is the same file that Lect_Param reads as
-        ' "keyboard.ini".
-        FileOpen(fnum, "Keyboard.ini", OpenMode.Binary)
+        FileOpen(fnum, "keyboard.ini", OpenMode.Binary)
         FilePut(fnum, Key)
         FileClose(fnum)
 
@@ -497,7 +496,7 @@ Partial Public Class MainForm
         ' This runs only if the sound device was created. The buffers are released before the
         ' device they came from.
         If Not IsNothing(_dev) Then
-            Son(False)
+            __Son(False)
             ' Dispose of the device and buffers
             _secondaryBuffer.Dispose()
             _primaryBuffer.Dispose()

@@ -179,15 +179,15 @@ Partial Public Class MainForm
             cpu.regPC = adr
         Next k
 
-        Desass.Font = New Font("Courier New", Desass.SelectionFont.Size, FontStyle.Regular)
+        Desass.Font = New Font("Courier New", Desass.Font.Size, FontStyle.Regular)
         Desass.Text = text
 
-        Desass.Font = New Font("Courier New", Desass.SelectionFont.Size, FontStyle.Italic)
+        Desass.Font = New Font("Courier New", Desass.Font.Size, FontStyle.Italic)
 
         If Index_Char_1 >= 0 Then
             Desass.SelectionStart = Index_Char_1
             Desass.SelectionLength = Index_Char_2
-            Desass.SelectionFont = New Font("Courier New", Desass.SelectionFont.Size, Desass.SelectionFont.Style Or FontStyle.Bold Or FontStyle.Underline)
+            Desass.SelectionFont = New Font("Courier New", Desass.Font.Size, Desass.Font.Style Or FontStyle.Bold Or FontStyle.Underline)
         End If
 
         cpu.regPC = adr
@@ -307,14 +307,14 @@ Partial Public Class MainForm
         Dim val As Integer
 
         val = &HFF
-        keyboard(0) = &HFF
-        keyboard(1) = val
-        keyboard(2) = val
-        keyboard(3) = val
-        keyboard(4) = val
-        keyboard(5) = val
-        keyboard(6) = val
-        keyboard(7) = &HFF
+        Global.Hector.Hector.keyboard(0) = &HFF
+        Global.Hector.Hector.keyboard(1) = val
+        Global.Hector.Hector.keyboard(2) = val
+        Global.Hector.Hector.keyboard(3) = val
+        Global.Hector.Hector.keyboard(4) = val
+        Global.Hector.Hector.keyboard(5) = val
+        Global.Hector.Hector.keyboard(6) = val
+        Global.Hector.Hector.keyboard(7) = &HFF
 
         If e.KeyValue = Keys.ControlKey Then m_Action = 0
     End Sub
@@ -559,14 +559,14 @@ Partial Public Class MainForm
         End Select
         ' Writes the whole row, so only this key's bit is cleared and another key held on the same
         ' row is released. E.g. D writes Not 64 to row 4, leaving every bit but bit 6 set.
-        keyboard(i) = Not val
+        Global.Hector.Hector.keyboard(i) = Not val
         ' Runs after the row write, so the modifier bit on row 0 survives even when i is 0. The
         ' test is for Ctrl alone; Ctrl+Shift clears neither bit.
         If e.Modifiers = Keys.Control Then
-            keyboard(0) = (Not &H40) And keyboard(0)
+            Global.Hector.Hector.keyboard(0) = (Not &H40) And Global.Hector.Hector.keyboard(0)
         End If
         If e.Modifiers = Keys.Shift Then
-            keyboard(0) = (Not &H80) And keyboard(0)
+            Global.Hector.Hector.keyboard(0) = (Not &H80) And Global.Hector.Hector.keyboard(0)
         End If
     End Sub
 End Class

@@ -7,7 +7,6 @@ Partial Public Class MainForm
 
 #Region "Clavier"
 
-	Declare Function GetAsyncKeyState Lib "User32.dll" (ByVal vKey As Integer) As Short
 
 #Region "Vieux_Clavier"
 	''' <summary>
@@ -611,7 +610,7 @@ Partial Public Class MainForm
 		' Rows are active-low: a pressed key is a 0 bit. For example, typing "A" gives row 3 = 2
 		' and row 0 = 128, so the low bytes become FD and 7F.
 		For repkeyboardarray = 0 To 7
-			keyboard(repkeyboardarray) = Not KeysArray(repkeyboardarray)
+			Global.Hector.Hector.keyboard(repkeyboardarray) = Not KeysArray(repkeyboardarray)
 		Next
 	End Sub
 #End Region

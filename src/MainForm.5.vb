@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports System.Threading
-Imports SharpDX
 Imports SharpDX.DirectSound
 Imports SharpDX.Multimedia
 
@@ -117,8 +116,8 @@ Partial Public Class MainForm
             _primaryBuffer.Format = waveFmt
             _secondaryBuffer = New SecondarySoundBuffer(_dev, secondaryDesc)
 
-            Dim stream As DataStream
-            Dim waveData As New DataStream(10, True, True)
+            Dim stream As SharpDX.DataStream
+            Dim waveData As New SharpDX.DataStream(10, True, True)
             waveData.Close()
 
             ' With EntireBuffer the size argument is ignored and the whole buffer is locked;
@@ -161,6 +160,8 @@ Partial Public Class MainForm
 
             AY.AY8912_init(1500000, SampleRate, 8)
 
+            ' Le tampon qui vient d'être créé ne joue pas encore.
+            Old_Status_Play = False
             __Son(True)
         End If
 
@@ -235,7 +236,7 @@ Partial Public Class MainForm
                 If Bit_Son = True Then Buffer_SN = 0 'Onu chicago
                 ' While the motor runs only the tape signal is heard. AY.RenderByte is not called
                 ' then, so the AY does not advance.
-                If MotorON = True Then
+                If Magneto.MotorON = True Then
 
                     '???? Pas de son, mais durée du cassette fake a 1536 tstate
 
@@ -253,10 +254,10 @@ Partial Public Class MainForm
 
                 Echant_Fltr(Filtre_Index) = Buffer_SN
                 Somme = 0
-                ' Weighted average over the last Filtre_Prof samples. Courbe(0) weights the newest
-                ' sample, Courbe(1) the oldest, and the rest follow in order of age;
+                ' Weighted average over the last Filtre_Prof samples. h(0) weights the newest
+                ' sample, h(1) the oldest, and the rest follow in order of age;
                 ' Filtre_KhMoyen scales the sum back down.
-                For i As Integer = 0 To Filtre_Prof - 1 : Somme += Echant_Fltr((Filtre_Index + i) Mod Filtre_Prof) * Courbe(i) : Next
+                For i As Integer = 0 To Filtre_Prof - 1 : Somme += Echant_Fltr((Filtre_Index + i) Mod Filtre_Prof) * h(i) : Next
                 Somme = Somme / Filtre_KhMoyen
                 ' Slot Echant_Total - 1 is never filled, here or by the padding. Once the chunk is
                 ' full, further samples are discarded and Filtre_Index stops advancing, so each
@@ -350,7 +351,7 @@ Partial Public Class MainForm
                     ERROR_BUFF_NR = 0
                     Label10.Select()
 
-                    If MotorON Then
+                    If Magneto.MotorON Then
                         Select Case ColorNr
                             Case 0 : Affichage_Frame = "|"c
                             Case 1 : Affichage_Frame = "/"c
@@ -532,8 +533,8 @@ Partial Public Class MainForm
         local_tstatesDisc = 0
         Proc_Disc2.Z80Reset(local_tstatesDisc, TstatesPerInterruptDisc)
         BST = False
-        Disc2_data_r_ready = False
-        Disc2_data_w_ready = False
+        Disc2.Disc2_data_r_ready = False
+        Disc2.Disc2_data_w_ready = False
         Init_uPD()
     End Sub
 
@@ -554,7 +555,7 @@ Partial Public Class MainForm
         ToolStripEnregistrerMenuItem.Checked = Enregistre_WAV
         ToolStripEnregistrerK7MenuItem.Checked = Enregistre_K7
         If Len(Nom_K7) Then
-            Init_Cassette(Nom_K7)
+            Magneto.Init_Cassette(Nom_K7)
             ' Keeps the text after the last backslash, and InStrRev gives 0 when there is none, so
             ' the whole name is kept. "C:\k7\jeu.k7" gives "jeu.k7".
             ToolStripStatus_K7.Text = "K7 : " & Microsoft.VisualBasic.Right(Nom_K7, Nom_K7.Length _
@@ -573,7 +574,7 @@ Partial Public Class MainForm
         ' Cancelling leaves FileName empty, which also empties Nom_K7, and nothing is loaded.
         Nom_K7 = ofd.FileName
         If Len(Nom_K7) Then
-            Init_Cassette(Nom_K7)
+            Magneto.Init_Cassette(Nom_K7)
             ToolStripStatus_K7.Text = "K7 : " & Microsoft.VisualBasic.Right(ofd.FileName, ofd.FileName.Length _
             - InStrRev(Nom_K7, "\")) & " "
             My.Settings.File_K7 = Nom_K7
@@ -722,7 +723,7 @@ Partial Public Class MainForm
         End If
         sfd.Title = "Choisir un nom de fichier pour enregistrer le lecteur A:"
 
-        Dim Resultat As Result = sfd.ShowDialog()
+        Dim Resultat As DialogResult = sfd.ShowDialog()
 
         If Len(sfd.FileName) = 0 Or Resultat = DialogResult.Cancel Then
             __Son(True)
@@ -752,7 +753,7 @@ Partial Public Class MainForm
         End If
 
         sfd.Title = "Choisir un nom de fichier pour enregistrer le lecteur B:"
-        Dim Resultat As Result = sfd.ShowDialog()
+        Dim Resultat As DialogResult = sfd.ShowDialog()
 
         If Not (Len(sfd.FileName) = 0 Or Resultat = DialogResult.Cancel) Then
             Sauve_disquette(sfd.FileName, 1, DiskB_type)
@@ -825,6 +826,20 @@ Partial Public Class MainForm
 
     Private Sub CopieÉcranJPGToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopieÉcranJPGToolStripMenuItem.Click
         Save_Copie_Ecran("JPG")
+    End Sub
+
+    ''' <summary>
+    ''' Enregistre l'écran Hector dans le dossier courant, sans dialogue (Clavier2 l'appelle à chaque
+    ''' frame où la touche est tenue : le nom à la seconde près évite d'en faire des centaines).
+    ''' </summary>
+    Public Sub Save_Copie_Ecran(ByVal Format_Image As String)
+        If Screen Is Nothing Then Exit Sub
+        Dim Nom As String = "Ecran_" & Format(Now, "yyyyMMdd_HHmmss")
+        If Format_Image = "JPG" Then
+            Screen.Save(Nom & ".jpg", Imaging.ImageFormat.Jpeg)
+        Else
+            Screen.Save(Nom & ".bmp", Imaging.ImageFormat.Bmp)
+        End If
     End Sub
 
 End Class

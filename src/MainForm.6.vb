@@ -7,7 +7,6 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.IO
-Imports SharpDX
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
@@ -161,12 +160,202 @@ Partial Public Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Sort du debugger et relance l'émulation là où elle s'était arrêtée.
+    ''' </summary>
+    Public Sub Continuer()
+        Debuggage = False
+        ModeTrace = False
+        Mise_a_jour_controles()
+        Run_Hector()
+    End Sub
 
-    Private Sub ButtonReduit_Click(sender As Object, e As EventArgs)
+    'Lancement de la machine choisie
+    Private Sub PictureBoxLancement_Click(sender As Object, e As EventArgs) Handles PictureBoxLancement.Click
+        ' Sous Mono, la souris resterait capturée par l'image pendant toute l'émulation.
+        PictureBoxLancement.Capture = False
+        PictureBoxLancement.Visible = False
+        Run_Hector()
+    End Sub
+
+    Private Sub ComboTrace_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboTrace.SelectedIndexChanged
+        If Debuggage Then ComboZ80_SelectedIndexChanged(sender, e)
+    End Sub
+
+    'Entrée dans le debugger, ou reprise de l'émulation
+    Private Sub ButtonContinu_Click(sender As Object, e As EventArgs) Handles ButtonContinu.Click, StartDebugToolStripMenuItem.Click, ContinuerToolStripMenuItem.Click
+        If Debuggage Then
+            Continuer()
+        Else
+            Debuggage = True
+            Changement_Taille()
+            Mise_a_jour_controles()
+        End If
+    End Sub
+
+    'Exécute une seule instruction du Z80 affiché
+    Private Sub ButtonStep_Click(sender As Object, e As EventArgs) Handles ButtonStep.Click
+        If ComboZ80.Text = "Z80 Hector" Then
+            Proc.execute_OneShot(local_tstates)
+        Else
+            Proc_Disc2.execute_OneShot(local_tstatesDisc)
+        End If
+        Affichage_Debug(True)
+    End Sub
+
+    'Trace : l'émulation continue en mettant à jour l'affichage du debugger
+    Private Sub ButtonTrace_Click(sender As Object, e As EventArgs) Handles ButtonTrace.Click
+        ModeTrace = Not ModeTrace
+        Mise_a_jour_controles()
+        If ModeTrace Then Run_Hector()
+    End Sub
+
+    'Point d'arrêt sur une adresse (hexa) ou un symbole
+    Private Sub ButtonBreakpoint_Click(sender As Object, e As EventArgs) Handles ButtonBreakpoint.Click, SetBreakpointToolStripMenuItem.Click
+        Dim Adresse As String = InputBox("Point d'arrêt pour le " & ComboZ80.Text & " :" & vbCr & vbCr & "Adresse en Hexadécimal ou symbole, svp.", "Point d'arrêt...", "")
+        If Adresse = "" Then Exit Sub
+        If ComboZ80.Text = "Z80 Hector" Then
+            Adr_Break_Hector = Cherche_Symbole(Adresse)
+        Else
+            Adr_Break_Disc2 = Cherche_Symbole(Adresse)
+        End If
+    End Sub
+
+    'Le désassemblage part du PC : la nouvelle adresse devient le PC du Z80 affiché
+    Private Sub ButtonDessass_Click(sender As Object, e As EventArgs) Handles ButtonDessass.Click, NouvelleAdresseDessassemblageToolStripMenuItem.Click
+        Dim Adresse As String = InputBox("Adresse de désassemblage pour le " & ComboZ80.Text & " :" & vbCr & vbCr & "Adresse en Hexadécimal ou symbole, svp.", "Désassemblage...", "")
+        If Adresse = "" Then Exit Sub
+        If ComboZ80.Text = "Z80 Hector" Then
+            Proc.regPC = Cherche_Symbole(Adresse)
+        Else
+            Proc_Disc2.regPC = Cherche_Symbole(Adresse)
+        End If
+        Affichage_Debug(True)
+    End Sub
+
+    Private Sub DéplierLaPageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DéplierLaPageToolStripMenuItem.Click
+        If Me.Width < 1100 Then
+            Debuggage = True
+            Changement_Taille()
+            Mise_a_jour_controles()
+        Else
+            Reduire_et_Continuer()
+        End If
+    End Sub
+
+    Private Sub DebugAvancéToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DebugAvancéToolStripMenuItem.Click
+        Dim FormAdvDebug As New AdvDebug
+        FormAdvDebug.ShowDialog()
+        Mise_a_jour_controles()
+    End Sub
+
+    Private Sub Bp_Chrg_Symbl_Click(sender As Object, e As EventArgs) Handles Bp_Chrg_Symbl.Click
+        Dim ofd As New OpenFileDialog
+        ofd.Filter = "Symboles PASMO (*.sym, *.txt)|*.sym;*.txt|Tous (*.*)|*.*"
+        ofd.Title = "Choisir le fichier de symboles"
+        If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Charge_Symbol(ofd.FileName)
+        Affichage_Debug(True)
+    End Sub
+
+    'Charge un binaire à une adresse, fixe PC (et SP) et un éventuel point d'arrêt
+    Private Sub ChargementBinaireToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChargementBinaireToolStripMenuItem.Click
+        Dim ofd As New OpenFileDialog
+        ofd.Filter = "Fichier binaire (*.BIN)|*.BIN|Tous (*.*)|*.*"
+        ofd.Title = "Choisir le fichier binaire à charger"
+        If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Adresses As New Adr_Lancement
+        If Adresses.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Adr As Integer = Conv_Strg_To_Int(Adresses.TextAdr_Chgmt.Text)
+        For Each Octet As Byte In IO.File.ReadAllBytes(ofd.FileName)
+            MemW(Adr And &HFFFF, Octet)
+            Adr += 1
+        Next
+        Proc.regPC = Conv_Strg_To_Int(Adresses.TextAdr_PC.Text)
+        If Adresses.CheckSP.Checked Then Proc.regSP = Conv_Strg_To_Int(Adresses.TextAdr_SP.Text)
+        If Adresses.TextAdr_B.Text <> "" Then Adr_Break_Hector = Cherche_Symbole(Adresses.TextAdr_B.Text)
+    End Sub
+
+    'Assemble une source avec PASMO puis charge ses symboles
+    Private Sub CompilationZ80ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CompilationZ80ToolStripMenuItem.Click
+        Dim ofd As New OpenFileDialog
+        ofd.Filter = "Source Z80 (*.asm)|*.asm|Tous (*.*)|*.*"
+        ofd.Title = "Choisir la source à compiler avec PASMO"
+        If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Base As String = IO.Path.ChangeExtension(ofd.FileName, Nothing)
+        Dim Pasmo As New Process
+        Pasmo.StartInfo.FileName = "pasmo"
+        Pasmo.StartInfo.Arguments = "--bin """ & ofd.FileName & """ """ & Base & ".bin"" """ & Base & ".sym"""
+        Pasmo.StartInfo.UseShellExecute = False
+        Pasmo.StartInfo.RedirectStandardError = True
+        Pasmo.Start()
+        Dim Erreurs As String = Pasmo.StandardError.ReadToEnd()
+        Pasmo.WaitForExit()
+        If Pasmo.ExitCode <> 0 Then
+            MsgBox(Erreurs, MsgBoxStyle.Critical, "PASMO")
+            Exit Sub
+        End If
+        MsgBox("Binaire : " & Base & ".bin", , "PASMO")
+        Charge_Symbol(Base & ".sym")
+    End Sub
+
+    Private Sub HelpPASMOToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HelpPASMOToolStripMenuItem.Click
+        MsgBox("Compilation Z80 : pasmo --bin source.asm source.bin source.sym" & vbCrLf & vbCrLf &
+               "Le binaire se charge par Chargement binaire, et les symboles (LABEL EQU 0C000H) sont chargés dans le debugger." & vbCrLf &
+               "PASMO doit être installé et accessible (PATH).", , "Help PASMO")
+    End Sub
+
+    'Dump machine : mémoire programme, vidéo et pages ROM 1 et 2
+    Private Sub ToolStripMenuSauveDump_Click(sender As Object, e As EventArgs) Handles ToolStripMenuSauveDump.Click
+        Dim sfd As New SaveFileDialog
+        sfd.Filter = "Dump machine (*.DMP)|*.DMP"
+        sfd.Title = "Choisir un nom de fichier pour le dump machine"
+        If sfd.ShowDialog() <> DialogResult.OK Then Exit Sub
+        IO.File.WriteAllBytes(sfd.FileName, mem_P0.Concat(mem_H).Concat(mem_P1).Concat(mem_P2).ToArray())
+    End Sub
+
+    Private Sub RestitutionDumpMémoireToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RestitutionDumpMémoireToolStripMenuItem.Click
+        Dim ofd As New OpenFileDialog
+        ofd.Filter = "Dump machine (*.DMP)|*.DMP"
+        ofd.Title = "Choisir le dump machine à restituer"
+        If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Dump_Lu As Byte() = IO.File.ReadAllBytes(ofd.FileName)
+        Array.Copy(Dump_Lu, 0, mem_P0, 0, mem_P0.Length)
+        Array.Copy(Dump_Lu, mem_P0.Length, mem_H, 0, mem_H.Length)
+        Array.Copy(Dump_Lu, mem_P0.Length + mem_H.Length, mem_P1, 0, mem_P1.Length)
+        Array.Copy(Dump_Lu, mem_P0.Length + mem_H.Length + mem_P1.Length, mem_P2, 0, mem_P2.Length)
+        If Debuggage Then Affichage_Debug(True)
+    End Sub
+
+    Private Sub ToolStripMenuResetHec_Click(sender As Object, e As EventArgs) Handles ToolStripMenuResetHec.Click
+        Proc.Z80Reset(local_tstates, TstatesPerInterrupt)
+        Reset_Hector()
+    End Sub
+
+    Private Sub ToolStripMenuResetD2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuResetD2.Click
+        Reset_Disc2()
+    End Sub
+
+    Private Sub TraceDesCommandesUPD765ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TraceDesCommandesUPD765ToolStripMenuItem.Click
+        Demande_Trace_FD = Not Demande_Trace_FD
+        Mise_a_jour_controles()
+    End Sub
+
+    Private Sub ToolStripMenuMEA_Click(sender As Object, e As EventArgs) Handles ToolStripMenuMEA.Click
+        Demande_Trace_MEA = Not Demande_Trace_MEA
+        Mise_a_jour_controles()
+    End Sub
+
+    Private Sub QuitterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuitterToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+
+    Private Sub ButtonReduit_Click(sender As Object, e As EventArgs) Handles ButtonReduit.Click
         Reduire_et_Continuer()
     End Sub
 
-    Private Sub ButtonDump_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonDump_Click(sender As Object, e As EventArgs) Handles ButtonDump.Click
         Dim adrDUMP As String
         adrDUMP = InputBox("Adresse de DUMP pour le " & ComboZ80.Text & " :" & vbCr & vbCr & "Saisie en Hexadécimal, svp." & vbCrLf & " (Mémoire dans la page courante)", "Adresse DUMP...", "0000")
         ' The "0000" prefix gives at least four hex digits even when the box is left empty.
@@ -174,16 +363,16 @@ Partial Public Class MainForm
         AdresseBaseDump = Conv_Strg_To_Int(adrDUMP)
 
         Dump()
-        Affichage_Debug()
+        Affichage_Debug(False)
 
     End Sub
 
 
-    Private Sub ButtonModifMem_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonModifMem_Click(sender As Object, e As EventArgs) Handles ButtonModifMem.Click
         Modif_Mem(AdresseBaseDump)
     End Sub
 
-    Private Sub TraceK7_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub TraceK7_MouseDown(sender As Object, e As MouseEventArgs) Handles TraceK7.MouseDown
 
         ' The 12-character prefix test accepts both the plain and the video memory dump views.
         If Not Debuggage Or Not Strings.Left(ComboTrace.Text, 12) = "Dump Mémoire" Then Exit Sub
@@ -208,7 +397,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TraceK7_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub TraceK7_MouseMove(sender As Object, e As MouseEventArgs) Handles TraceK7.MouseMove
         ' Only the exact "Dump Mémoire" text gets the cross cursor. The column bounds match those
         ' in the click handler.
         If ComboTrace.Text <> "Dump Mémoire" Then TraceK7.Cursor = System.Windows.Forms.Cursors.Arrow : Exit Sub
@@ -329,7 +518,7 @@ Partial Public Class MainForm
             ' Clears the low 4 bits, for example 0x1234 becomes 0x1230. The parameter is ByRef, so
             ' the caller's variable receives this aligned address.
             Adr_Modif = Adr_Modif And 65520
-            Affichage_Debug()
+            Affichage_Debug(False)
 
             ' Writes in video RAM (RAM page 1, from 49152 up) need a screen redraw to show.
             If FormModifMem.ComboBoxRAM.SelectedIndex = 1 And Adr_Modif >= 49152 Then
@@ -346,7 +535,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TextPC_Click(sender As Object, e As EventArgs)
+    Private Sub TextPC_Click(sender As Object, e As EventArgs) Handles TextPC.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -358,7 +547,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regPC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regPC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regPC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -368,7 +557,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TextAF_Click(sender As Object, e As EventArgs)
+    Private Sub TextAF_Click(sender As Object, e As EventArgs) Handles TextAF.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -381,7 +570,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regA = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regA = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regA = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -390,7 +579,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextAFp_Click(sender As Object, e As EventArgs)
+    Private Sub TextAFp_Click(sender As Object, e As EventArgs) Handles TextAFp.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -401,7 +590,7 @@ Partial Public Class MainForm
 
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If ComboZ80.Text = "Z80 Hector" Then
-                regAF_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regAF_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regAF_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -410,7 +599,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextBC_Click(sender As Object, e As EventArgs)
+    Private Sub TextBC_Click(sender As Object, e As EventArgs) Handles TextBC.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -425,8 +614,8 @@ Partial Public Class MainForm
                 ' A 16-bit entry is split: low byte to C, high byte to B. For example 0x1234 gives
                 ' C=0x34 and B=0x12. The masked value is a multiple of 256, so the division is
                 ' exact.
-                regC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 255
-                regB = (Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 65280) / 256
+                Proc.regC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 255
+                Proc.regB = (Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 65280) / 256
             Else
                 Proc_Disc2.regC = Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 255
                 Proc_Disc2.regB = (Conv_Strg_To_Int(FormModifReg.TextValReg.Text) And 65280) / 256
@@ -436,7 +625,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextDE_Click(sender As Object, e As EventArgs)
+    Private Sub TextDE_Click(sender As Object, e As EventArgs) Handles TextDE.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -448,7 +637,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regDE = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regDE = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regDE = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -457,7 +646,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextBCp_Click(sender As Object, e As EventArgs)
+    Private Sub TextBCp_Click(sender As Object, e As EventArgs) Handles TextBCp.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -468,7 +657,7 @@ Partial Public Class MainForm
 
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If ComboZ80.Text = "Z80 Hector" Then
-                regBC_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regBC_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regBC_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -476,7 +665,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextHL_Click(sender As Object, e As EventArgs)
+    Private Sub TextHL_Click(sender As Object, e As EventArgs) Handles TextHL.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -487,7 +676,7 @@ Partial Public Class MainForm
 
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If ComboZ80.Text = "Z80 Hector" Then
-                regHL = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regHL = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regHL = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -496,7 +685,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextHLp_Click(sender As Object, e As EventArgs)
+    Private Sub TextHLp_Click(sender As Object, e As EventArgs) Handles TextHLp.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -508,7 +697,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regHL_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regHL_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regHL_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -518,7 +707,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub TextDEp_Click(sender As Object, e As EventArgs)
+    Private Sub TextDEp_Click(sender As Object, e As EventArgs) Handles TextDEp.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -530,7 +719,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regDE_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regDE_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regDE_ = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -538,7 +727,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextIX_Click(sender As Object, e As EventArgs)
+    Private Sub TextIX_Click(sender As Object, e As EventArgs) Handles TextIX.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -550,7 +739,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regIX = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regIX = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regIX = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -559,7 +748,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextIY_Click(sender As Object, e As EventArgs)
+    Private Sub TextIY_Click(sender As Object, e As EventArgs) Handles TextIY.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -571,7 +760,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regIY = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regIY = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regIY = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -580,7 +769,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub TextSP_Click(sender As Object, e As EventArgs)
+    Private Sub TextSP_Click(sender As Object, e As EventArgs) Handles TextSP.Click
         Dim FormModifReg As New Modif_Reg
 
 
@@ -592,7 +781,7 @@ Partial Public Class MainForm
         If FormModifReg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                regSP = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
+                Proc.regSP = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             Else
                 Proc_Disc2.regSP = Conv_Strg_To_Int(FormModifReg.TextValReg.Text)
             End If
@@ -601,7 +790,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub CheckC_Click(sender As Object, e As EventArgs)
+    Private Sub CheckC_Click(sender As Object, e As EventArgs) Handles CheckC.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "CARRY"
         ' Click fires after the checkbox has toggled, so Checked already shows the proposed new
@@ -616,7 +805,7 @@ Partial Public Class MainForm
             If ComboZ80.Text = "Z80 Hector" Then
                 ' The flag is inverted rather than set from the checkbox. This relies on the flag
                 ' having matched the box before the click.
-                fC = Not fC
+                Proc.fC = Not Proc.fC
             Else
                 Proc_Disc2.fC = Not Proc_Disc2.fC
             End If
@@ -626,7 +815,7 @@ Partial Public Class MainForm
         Affichage_Debug(True)
     End Sub
 
-    Private Sub CheckH_Click(sender As Object, e As EventArgs)
+    Private Sub CheckH_Click(sender As Object, e As EventArgs) Handles CheckH.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "HALF-CARRY"
         If CheckH.Checked Then
@@ -637,7 +826,7 @@ Partial Public Class MainForm
         If MsgBox("Garder le changement du bit " & Nom_bit & " en " & S_bit & " ? ", vbOKCancel, " Changer le bit " & Nom_bit & "  ?") = vbOK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                fH = Not fH
+                Proc.fH = Not Proc.fH
             Else
                 Proc_Disc2.fH = Not Proc_Disc2.fH
             End If
@@ -646,7 +835,7 @@ Partial Public Class MainForm
         Affichage_Debug(True)
     End Sub
 
-    Private Sub CheckZ_Click(sender As Object, e As EventArgs)
+    Private Sub CheckZ_Click(sender As Object, e As EventArgs) Handles CheckZ.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "ZERO"
         If CheckZ.Checked Then
@@ -657,7 +846,7 @@ Partial Public Class MainForm
         If MsgBox("Garder le changement du bit " & Nom_bit & " en " & S_bit & " ? ", vbOKCancel, " Changer le bit " & Nom_bit & "  ?") = vbOK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                fZ = Not fZ
+                Proc.fZ = Not Proc.fZ
             Else
                 Proc_Disc2.fZ = Not Proc_Disc2.fZ
             End If
@@ -666,7 +855,7 @@ Partial Public Class MainForm
         Affichage_Debug(True)
     End Sub
 
-    Private Sub CheckS_Click(sender As Object, e As EventArgs)
+    Private Sub CheckS_Click(sender As Object, e As EventArgs) Handles CheckS.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "Signe"
         If CheckS.Checked Then
@@ -677,7 +866,7 @@ Partial Public Class MainForm
         If MsgBox("Garder le changement du bit " & Nom_bit & " en " & S_bit & " ? ", vbOKCancel, " Changer le bit " & Nom_bit & "  ?") = vbOK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                fS = Not fS
+                Proc.fS = Not Proc.fS
             Else
                 Proc_Disc2.fS = Not Proc_Disc2.fS
             End If
@@ -687,7 +876,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub CheckP_Click(sender As Object, e As EventArgs)
+    Private Sub CheckP_Click(sender As Object, e As EventArgs) Handles CheckP.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "PARITY / OVERFLOW"
         If CheckP.Checked Then
@@ -698,7 +887,7 @@ Partial Public Class MainForm
         If MsgBox("Garder le changement du bit " & Nom_bit & " en " & S_bit & " ? ", vbOKCancel, " Changer le bit " & Nom_bit & "  ?") = vbOK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                fPV = Not fPV
+                Proc.fPV = Not Proc.fPV
             Else
                 Proc_Disc2.fPV = Not Proc_Disc2.fPV
             End If
@@ -707,7 +896,7 @@ Partial Public Class MainForm
         Affichage_Debug(True)
     End Sub
 
-    Private Sub CheckN_Click(sender As Object, e As EventArgs)
+    Private Sub CheckN_Click(sender As Object, e As EventArgs) Handles CheckN.Click
         Dim S_bit, Nom_bit As String
         Nom_bit = "NEGATIVE"
         If CheckN.Checked Then
@@ -718,7 +907,7 @@ Partial Public Class MainForm
         If MsgBox("Garder le changement du bit " & Nom_bit & " en " & S_bit & " ? ", vbOKCancel, " Changer le bit " & Nom_bit & "  ?") = vbOK Then
 
             If ComboZ80.Text = "Z80 Hector" Then
-                fN = Not fN
+                Proc.fN = Not Proc.fN
             Else
                 Proc_Disc2.fN = Not Proc_Disc2.fN
             End If
@@ -726,7 +915,7 @@ Partial Public Class MainForm
         Affichage_Debug(True)
     End Sub
 
-    Private Sub ComboZ80_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboZ80_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboZ80.SelectedIndexChanged
         TraceK7.Text = ""
 
         ' The animation table view hides the dump navigation buttons and uses a larger font.
@@ -859,7 +1048,7 @@ Partial Public Class MainForm
         Old_Status_Play = Start
 
     End Sub
-    Private Sub ButtonClear_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonClear_Click(sender As Object, e As EventArgs) Handles ButtonClear.Click
         Arduino.Strg_ARD = ""
         WD1793.Strg_FdC1793 = ""
         uPD765.Strg_FdC765 = ""
@@ -875,11 +1064,11 @@ Partial Public Class MainForm
         m_AU(8) = Not m_AU(8)
     End Sub
 
-    Private Sub CheckAU0_Click(sender As Object, e As EventArgs)
+    Private Sub CheckAU0_Click(sender As Object, e As EventArgs) Handles CheckAU0.Click
         m_AU(0) = Not m_AU(0)
     End Sub
 
-    Private Sub CheckAU1_Click(sender As Object, e As EventArgs)
+    Private Sub CheckAU1_Click(sender As Object, e As EventArgs) Handles CheckAU1.Click
         m_AU(1) = Not m_AU(1)
     End Sub
 
@@ -887,7 +1076,7 @@ Partial Public Class MainForm
         m_AU(9) = Not m_AU(9)
     End Sub
 
-    Private Sub CheckAU2_Click(sender As Object, e As EventArgs)
+    Private Sub CheckAU2_Click(sender As Object, e As EventArgs) Handles CheckAU2.Click
         m_AU(2) = Not m_AU(2)
     End Sub
 
@@ -895,7 +1084,7 @@ Partial Public Class MainForm
         m_AU(10) = Not m_AU(10)
     End Sub
 
-    Private Sub CheckAU3_Click(sender As Object, e As EventArgs)
+    Private Sub CheckAU3_Click(sender As Object, e As EventArgs) Handles CheckAU3.Click
         m_AU(3) = Not m_AU(3)
     End Sub
 
@@ -903,7 +1092,7 @@ Partial Public Class MainForm
         m_AU(11) = Not m_AU(11)
     End Sub
 
-    Private Sub CheckAU4_Click(sender As Object, e As EventArgs)
+    Private Sub CheckAU4_Click(sender As Object, e As EventArgs) Handles CheckAU4.Click
         m_AU(4) = Not m_AU(4)
     End Sub
 

@@ -31,13 +31,13 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub CheckForceMixer_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckForceMixer_CheckedChanged(sender As Object, e As EventArgs) Handles CheckForceMixer.CheckedChanged
         ButtonA_Mixer.Visible = CheckForceMixer.Checked
         ButtonB_Mixer.Visible = CheckForceMixer.Checked
         ButtonC_Mixer.Visible = CheckForceMixer.Checked
     End Sub
 
-    Private Sub ButtonA_Mixer_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonA_Mixer_Click(sender As Object, e As EventArgs) Handles ButtonA_Mixer.Click
         ' Toggles bit 0 of the mixer value. The &HFE mask also clears any bits above bit 7. For
         ' example, 5 becomes 4, and 4 becomes 5.
         Dim buffer As Integer = m_ValMixer And 1
@@ -45,13 +45,13 @@ Partial Public Class MainForm
         m_ValMixer = (m_ValMixer And &HFE) + buffer
     End Sub
 
-    Private Sub ButtonB_Mixer_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonB_Mixer_Click(sender As Object, e As EventArgs) Handles ButtonB_Mixer.Click
         Dim buffer As Integer = m_ValMixer And 2
         If buffer = 0 Then buffer = 2 Else buffer = 0
         m_ValMixer = (m_ValMixer And &HFD) + buffer
     End Sub
 
-    Private Sub ButtonC_Mixer_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonC_Mixer_Click(sender As Object, e As EventArgs) Handles ButtonC_Mixer.Click
         Dim buffer As Integer = m_ValMixer And 4
         If buffer = 0 Then buffer = 4 Else buffer = 0
         m_ValMixer = (m_ValMixer And &HFB) + buffer
@@ -164,7 +164,7 @@ Partial Public Class MainForm
         Affiche_Debug_SN()
     End Sub
 
-    Private Sub ButtonP100_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ButtonP100_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonP100.Click
         ' The dump base moves by 256-byte pages and is clamped to 0..&HFF00, so a full page always
         ' ends at or below &HFFFF.
         AdresseBaseDump += &H100
@@ -173,7 +173,7 @@ Partial Public Class MainForm
         Affichage_Debug(False)
     End Sub
 
-    Private Sub ButtonM100_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ButtonM100_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonM100.Click
         AdresseBaseDump -= &H100
         If AdresseBaseDump < 0 Then AdresseBaseDump = 0
         Dump()
@@ -316,7 +316,7 @@ Partial Public Class MainForm
     End Sub
 
     'Affiche la fenetre de modif du registre
-    Private Sub TB_AY_nfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TB_AY_nfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TB_AY_nfo.Click
         Dim modified_reg As New Registre_AY
         modified_reg.ShowDialog()
         ' Val yields 0 for empty or non-numeric text. The register write happens however the
@@ -514,6 +514,42 @@ Partial Public Class MainForm
         __Son(True)
     End Sub
 
+    'Joystick commandé par les touches : JOY(0) ou JOY(1)
+    Private Sub EmulationJOY_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EmulationJOY0ToolStripMenuItem.Click, EmulationJOY1ToolStripMenuItem.Click
+        If sender Is EmulationJOY1ToolStripMenuItem Then Joy_Select = 1 Else Joy_Select = 0
+        Mise_a_jour_controles()
+    End Sub
+
+    'Saisie automatique : Clavier2 tape le texte, un caractère après l'autre
+    Private Sub ToolStripMenuSaisie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuSaisie.Click
+        Dim ofd = New OpenFileDialog()
+        __Son(False)
+        ofd.Filter = "Texte (*.txt)|*.txt|Tous les fichiers (*.*)|*.*"
+        ofd.Title = "Choisir le texte à saisir"
+        ofd.ShowDialog()
+        If Len(ofd.FileName) <> 0 Then Lance_Saisie(File.ReadAllText(ofd.FileName, Encoding.Default))
+        __Son(True)
+    End Sub
+
+    Private Sub ToolStripMenuCollerTexte_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuCollerTexte.Click
+        Lance_Saisie(Clipboard.GetText())
+    End Sub
+
+    Private Sub Lance_Saisie(ByVal Texte As String)
+        ' Une fin de ligne (CR LF de Windows, LF de Linux) devient un seul CR : la touche Return.
+        ' Les octets sont ceux de Asc, auxquels Clavier2 compare chaque caractère.
+        Texte = Texte.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
+        If Texte.Length = 0 Then Exit Sub
+        Dim i As Integer
+        ReDim Saisie(Texte.Length - 1)
+        For i = 0 To Texte.Length - 1
+            Saisie(i) = Asc(Texte(i))
+        Next
+        Taille_Saisie = Texte.Length
+        Pointeur_Saisie = 0
+        Saisie_EC = True
+    End Sub
+
     'Hard Reset
     Private Sub HardResetToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HardResetToolStripMenuItem.Click
         Hard_Reset()
@@ -557,7 +593,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub AncienneVersionAffichageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AncienneVersionAffichageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AncienneVersionAffichageToolStripMenuItem.Click
         AncienneVersionAffichageToolStripMenuItem.Checked = Not AncienneVersionAffichageToolStripMenuItem.Checked
         Ancienne_Version_Affichage = AncienneVersionAffichageToolStripMenuItem.Checked
 
@@ -570,7 +606,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub Niveau1ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Niveau1ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Niveau1ToolStripMenuItem.Click
         AncunToolStripMenuItem.Checked = False
         Niveau1ToolStripMenuItem.Checked = True
         Niveau2ToolStripMenuItem.Checked = False
@@ -579,7 +615,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub Niveau2ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Niveau2ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Niveau2ToolStripMenuItem.Click
         AncunToolStripMenuItem.Checked = False
         Niveau1ToolStripMenuItem.Checked = False
         Niveau2ToolStripMenuItem.Checked = True
@@ -588,7 +624,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub AncunToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AncunToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AncunToolStripMenuItem.Click
         Niveau1ToolStripMenuItem.Checked = False
         AncunToolStripMenuItem.Checked = True
         Niveau2ToolStripMenuItem.Checked = False
@@ -597,7 +633,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub SaisieTexteRapideToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaisieTexteRapideToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaisieTexteRapideToolStripMenuItem.Click
         ' Speed_Text is 4 while fast text entry is checked, and 2 otherwise.
         If SaisieTexteRapideToolStripMenuItem.Checked Then
             SaisieTexteRapideToolStripMenuItem.Checked = False
@@ -652,7 +688,7 @@ Partial Public Class MainForm
         Return dta
     End Function
 
-    Private Sub ButtonSetAnimation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonSetAnimation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSetAnimation.Click
 
         Dim nitem As Integer
 

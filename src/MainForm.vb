@@ -25,6 +25,11 @@ Partial Public Class MainForm
     Public Const MD As Integer = 4
     Public Const ARD As Integer = 5
 
+    Public Enum emulateur
+        thomsonTO8 = 4
+        Hector_HRD_sd = 5
+    End Enum
+
     Public Video_Style_Vintage As Integer
     Dim Ancienne_Version_Affichage As Boolean
 
@@ -41,6 +46,7 @@ Partial Public Class MainForm
     'Interruption
     Dim Tstate_for_int As Long
     Dim Need_Loop_INT As Boolean
+    Dim Interrupt_ok As Boolean
 
     Public ValeurAD As Integer 'Valeur de la conversion an/num
     ''' <summary>

@@ -127,6 +127,7 @@ Public Class Trans_Txt_For
         swm.Close()
         If MsgBox("Done !" & vbCrLf & " On la charge dans VBHector ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             MainForm.Magneto.Init_Cassette(Mot_Sortie)
+            MainForm.Nom_K7 = Mot_Sortie
             MainForm.ToolStripStatus_K7.Text = "K7 : " & Microsoft.VisualBasic.Right(Mot_Sortie, Mot_Sortie.Length - InStrRev(Mot_Sortie, "\")) & " "
             My.Settings.File_K7 = Mot_Sortie
         End If

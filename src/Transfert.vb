@@ -305,7 +305,7 @@ Public Class Transfert
         ReDim Preserve data(Lon + 10)
 
 
-        FilePutObject(No_D, data)
+        FilePut(No_D, data)
         FileClose(No_S)
         FileClose(No_D)
 

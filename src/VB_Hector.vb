@@ -40,7 +40,7 @@ Public Class Imprimante
         ' With Pt_Imp = 0 this gives an empty array, so an empty file is written.
         ReDim Buffer_Imp(CInt(Pt_Imp) - 1)
         For I = 0 To Pt_Imp - 1
-            Buffer_Imp(I) = CByte(Imp(I))
+            Buffer_Imp(I) = CByte(Asc(Imp(I)))
         Next
         My.Computer.FileSystem.WriteAllBytes(Sauve_Fichier.FileName, Buffer_Imp, False)
     End Sub

@@ -122,6 +122,8 @@ Public Module WD1793
         ' is running.
         If (Cmd And &HF0) = &HD0 Then
             Actual_Commande = _FORCEINT
+            Put_Bit(Status, BUSY, False)
+            Exit Sub
         End If
 
 
@@ -243,6 +245,7 @@ Public Module WD1793
         Status = &H0
         Octet = 0
         Put_Bit(Status, DRQ, True) ' Demande de data
+        Put_Bit(Status, TRACK_00, True)
         Actual_Commande = _ERROR
 
     End Sub
@@ -287,9 +290,8 @@ Public Module WD1793
                 Put_Bit(Status, DRQ, True)
             End If
         Else
-            R_Track -= 1
-
             If R_Track > 0 Then
+                R_Track -= 1
                 Actual_Step_Direction = (R_Track < R_Track)
                 R_Track = R_Track
                 Status = &H0

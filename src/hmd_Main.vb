@@ -432,6 +432,20 @@ Public Class hmd_Main
         End If
     End Sub
 
+    Private Sub cherche_secteur()
+        ' Premier secteur libre (0) de la table de la face, qui reçoit le numéro du fichier.
+        For i As Integer = 0 To 620
+            If Entire_File(Position(Face_C, 0, 2, 400 + i)) = 0 Then
+                Entire_File(Position(Face_C, 0, 2, 400 + i)) = NumFil
+                Piste_C = i \ 9
+                Sector_C = (i Mod 9) + 1
+                Exit Sub
+            End If
+        Next
+        MsgBox("pas de place pour le fichier sur cette face ")
+        End
+    End Sub
+
     Private Sub Met_Nom()
         Dim I As Integer = -1
         Dim Code As Integer

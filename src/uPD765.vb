@@ -487,9 +487,12 @@ Public Module uPD765
             Case Else
                 If Demande_Trace_FD Then Strg_FdC765 &= "Erreur sur commande passée !" & vbCrLf
                 ST0 = &H80 ' Commande invalide
-                Status_uPD = State_uPD.Execute
+                Status_uPD = State_uPD.Resultat
+                Main = &HC0
                 Result(0) = ST0
                 Nb_Resu = 1
+                Pointeur_ecriture = 0
+                Nb_cmd = 0
         End Select
 
     End Sub
