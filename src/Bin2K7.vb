@@ -237,6 +237,8 @@ Public Class Bin2K7
             'si on clique dans Enregistrer
             If (.ShowDialog() <> DialogResult.Cancel) Then
                 If IO.File.Exists(.FileName) Then IO.File.Delete(.FileName)
+                ' K7 keeps one spare byte past Taille: only the PointeurK7 bytes pushed go on the tape.
+                ReDim Preserve K7(PointeurK7 - 1)
                 My.Computer.FileSystem.WriteAllBytes(.FileName, K7, False) 'écrit K7 dans le-fichier!
                 ' After a save the buffer starts empty, but Page_EC and Resol_EC keep their
                 ' values.

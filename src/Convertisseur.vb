@@ -215,7 +215,7 @@ Public Class Convertisseur
         Do
             Start = Start + 1
             Image_Bmp = "img" & Strings.Right("00000" & Start.ToString, 5) & ".bmp"
-            Image_Bmp = CheminListBMP & "\" & Image_Bmp
+            Image_Bmp = CheminListBMP & "/" & Image_Bmp
 
             Bmp = Image.FromFile(Image_Bmp)
 
@@ -490,7 +490,7 @@ Public Class Convertisseur
 
             System.Windows.Forms.Application.DoEvents()
             Image_Bmp = "img" & Strings.Right("00000" & (Start + 1).ToString, 5) & ".bmp"
-        Loop Until FileIO.FileSystem.FileExists(CheminListBMP & "\" & Image_Bmp) = False Or Start = Fin
+        Loop Until FileIO.FileSystem.FileExists(CheminListBMP & "/" & Image_Bmp) = False Or Start = Fin
 
         Out = 0
         ' Closing record, written after the last frame. It never goes through the sound pass.

@@ -370,7 +370,7 @@ Partial Class SpriteEditor
         Me.ButtonGenere.Location = New System.Drawing.Point(150, 26)
         Me.ButtonGenere.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
         Me.ButtonGenere.Name = "ButtonGenere"
-        Me.ButtonGenere.Size = New System.Drawing.Size(140, 23)
+        Me.ButtonGenere.Size = New System.Drawing.Size(140, 34)
         Me.ButtonGenere.TabIndex = 19
         Me.ButtonGenere.Text = "Génere data"
         Me.ButtonGenere.UseVisualStyleBackColor = True

@@ -186,7 +186,8 @@ Public Class SpriteEditor
 
     Private Sub ButtonGo_Click(sender As Object, e As EventArgs) Handles ButtonGo.Click
         ' Cacher le helper
-        Dim BeginX = 250
+        ' Right of the Outils group box, which would otherwise hide the first columns.
+        Dim BeginX = 330
         Dim BeginY = 10
         Dim IncrSize As Integer
         Helper.Visible = False

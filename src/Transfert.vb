@@ -302,7 +302,8 @@ Public Class Transfert
         FilePut(No_D, F12, , False)
         FilePut(No_D, F13)
 
-        ReDim Preserve data(Lon + 10)
+        ' Exactly the Lon samples announced in F13, so the file ends with the data chunk.
+        ReDim Preserve data(Lon - 1)
 
 
         FilePut(No_D, data)

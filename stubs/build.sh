@@ -25,4 +25,4 @@ for src in "$ici"/native/*.c; do
   gcc -shared -fPIC -O2 -o "$sortie/$nom" "$src" $options
 done
 # La table des touches par défaut
-[ -e "$sortie/keyboard.ini" ] || { [ -e "$ici/../src/keyboard.ini" ] && cp "$ici/../src/keyboard.ini" "$sortie/"; } || true
+[ -s "$sortie/keyboard.ini" ] || { [ -e "$ici/../src/keyboard.ini" ] && cp "$ici/../src/keyboard.ini" "$sortie/"; } || true
