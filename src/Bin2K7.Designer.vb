@@ -268,7 +268,7 @@ Partial Class Bin2K7
         Me.Label_Long.Name = "Label_Long"
         Me.Label_Long.Size = New System.Drawing.Size(274, 16)
         Me.Label_Long.TabIndex = 21
-        Me.Label_Long.Text = "Longueur du bloc de remplissage (Decimal) :"
+        Me.Label_Long.Text = "Longueur du bloc de remplissage (Hexa) :"
         Me.Label_Long.Visible = False
         '
         'TextBox_Long

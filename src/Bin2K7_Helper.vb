@@ -43,7 +43,8 @@ Public Class Bin2K7_Helper
         ' A blank or unmatched selection has index -1, which And 7 turns into 7 (Blanc). Example:
         ' C0 = 1 Rouge, C2 = 4 Bleu gives 1 + (4 << 3) = 33.
         x = (ComboBoxC0.SelectedIndex And 7) + ((ComboBoxC2.SelectedIndex And 7) << 3)
-        Set_Leave("1000", x.ToString, "1")
+        ' In hexadecimal, as Bin2K7 reads its fields.
+        Set_Leave("1000", Hex(x), "1")
 
     End Sub
     Private Sub ButtonC1C3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonC1C3.Click
@@ -53,7 +54,7 @@ Public Class Bin2K7_Helper
             ' Half tone sets bit 6 (&H40), so the value stays at most 127 and fits a Byte.
             x = x + &H40
         End If
-        Set_Leave("1800", x.ToString, "1")
+        Set_Leave("1800", Hex(x), "1")
 
     End Sub
 

@@ -80,12 +80,11 @@ Public Class Convertisseur
     Dim Type_enco As Encodage = Encodage.BASE
 
     ''' <summary>
-    ''' The form is hidden, not closed, so FormClosing does not run; the settings are saved here
-    ''' instead.
+    ''' Closing ends the dialog (under Mono, hiding it would leave the main window disabled), and
+    ''' FormClosing saves the settings.
     ''' </summary>
     Private Sub BPExit_Click(sender As Object, e As EventArgs) Handles BPExit.Click
-        MAJ_Param()
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -669,7 +668,7 @@ Public Class Convertisseur
         Dim CommandL As String
 
         Dim ofdFilm As New OpenFileDialog With {
-            .Filter = "Film |*.MP4;*.AVI",
+            .Filter = "Film |*.MP4;*.AVI;*.mp4;*.avi",
             .InitialDirectory = LabelPath.Text,
             .Multiselect = False,
             .CheckFileExists = False

@@ -187,7 +187,8 @@ Partial Public Class MainForm
         If Index_Char_1 >= 0 Then
             Desass.SelectionStart = Index_Char_1
             Desass.SelectionLength = Index_Char_2
-            Desass.SelectionFont = New Font("Courier New", Desass.Font.Size, Desass.Font.Style Or FontStyle.Bold Or FontStyle.Underline)
+            ' Sous Mono la sélection n'est parfois pas prise (longueur 0) : la police lèverait alors une exception.
+            If Desass.SelectionLength > 0 Then Desass.SelectionFont = New Font("Courier New", Desass.Font.Size, Desass.Font.Style Or FontStyle.Bold Or FontStyle.Underline)
         End If
 
         cpu.regPC = adr

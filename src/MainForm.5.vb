@@ -222,7 +222,7 @@ Partial Public Class MainForm
                 ' 200. Samples are spaced NbTCycle apart, about 1280 per frame, and the target
                 ' wraps with the frame.
                 Sample = mea8000_echantillon()
-                Local_tstate_next_echantillon = local_tstates + NbTCycle
+                Local_tstate_next_echantillon += NbTCycle
                 If (Local_tstate_next_echantillon > TstatesPerInterrupt) Then Local_tstate_next_echantillon -= TstatesPerInterrupt
             End If
 
@@ -259,7 +259,7 @@ Partial Public Class MainForm
                 ' Filtre_KhMoyen scales the sum back down.
                 For i As Integer = 0 To Filtre_Prof - 1 : Somme += Echant_Fltr((Filtre_Index + i) Mod Filtre_Prof) * h(i) : Next
                 Somme = Somme / Filtre_KhMoyen
-                ' Slot Echant_Total - 1 is never filled, here or by the padding. Once the chunk is
+                ' Slot Echant_Total - 1 is filled only by the padding below. Once the chunk is
                 ' full, further samples are discarded and Filtre_Index stops advancing, so each
                 ' new sample overwrites the same filter slot.
                 If InterruptIndex < Echant_Total - 1 Then 'evite d'écraser le premier echantillon
@@ -378,7 +378,7 @@ Partial Public Class MainForm
                     If Quitting = True Then Exit Sub
                 Else
                     '------------ SOUND ------------
-                    If InterruptIndex < Echant_Total - 1 Then
+                    If InterruptIndex < Echant_Total Then
 
                         Dim Lock_Buff_Array As Int16
 
@@ -389,11 +389,11 @@ Partial Public Class MainForm
                             Lock_Buff_Array = Buffer_SN_Array(Echant_Total - 1)
                         End If
 
-                        ' Fewer samples than Echant_Total - 1 arrived over these frames, so the
+                        ' Fewer samples than Echant_Total arrived over these frames, so the
                         ' gap is filled by repeating the last sample and counted in ERROR_BUFF_NR.
                         ' Surplus samples are dropped by the mixer's InterruptIndex check, so
                         ' every write has the same length.
-                        While InterruptIndex < Echant_Total - 1
+                        While InterruptIndex < Echant_Total
                             Buffer_SN_Array(InterruptIndex) = Lock_Buff_Array
                             InterruptIndex += 1
                             ERROR_BUFF_NR += 1
@@ -568,7 +568,7 @@ Partial Public Class MainForm
 
     Private Sub New_cassette()
         Dim ofd = New OpenFileDialog()
-        ofd.Filter = ("Cassette Image Files (*.K7, *.FOR)|*.K7;*.FOR")
+        ofd.Filter = ("Cassette Image Files (*.K7, *.FOR)|*.K7;*.FOR;*.k7;*.for")
         ofd.Title = ("Choisir un fichier K7 classique ou FORTH")
         ofd.ShowDialog()
         ' Cancelling leaves FileName empty, which also empties Nom_K7, and nothing is loaded.

@@ -164,10 +164,21 @@ Partial Public Class MainForm
     ''' Sort du debugger et relance l'émulation là où elle s'était arrêtée.
     ''' </summary>
     Public Sub Continuer()
+        ' En trace, Run_Hector tourne encore : sans le debug, sa boucle continue d'elle-même.
+        Dim En_Trace As Boolean = ModeTrace
         Debuggage = False
         ModeTrace = False
         Mise_a_jour_controles()
+        ' Relancée au retour du clic : sous Mono, le bouton ou le menu cliqué garderait la souris
+        ' pendant toute l'émulation.
+        If Not En_Trace Then BeginInvoke(New MethodInvoker(AddressOf Lancer_Hector))
+    End Sub
+
+    'Fait tourner la machine. Si la fenêtre a été fermée pendant ce temps, le DoEvents de
+    'Run_Hector a avalé (sous Mono) la demande de fin de l'application : on finit ici.
+    Private Sub Lancer_Hector()
         Run_Hector()
+        If IsDisposed Then End
     End Sub
 
     'Lancement de la machine choisie
@@ -175,7 +186,7 @@ Partial Public Class MainForm
         ' Sous Mono, la souris resterait capturée par l'image pendant toute l'émulation.
         PictureBoxLancement.Capture = False
         PictureBoxLancement.Visible = False
-        Run_Hector()
+        Lancer_Hector()
     End Sub
 
     Private Sub ComboTrace_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboTrace.SelectedIndexChanged
@@ -207,7 +218,7 @@ Partial Public Class MainForm
     Private Sub ButtonTrace_Click(sender As Object, e As EventArgs) Handles ButtonTrace.Click
         ModeTrace = Not ModeTrace
         Mise_a_jour_controles()
-        If ModeTrace Then Run_Hector()
+        If ModeTrace Then BeginInvoke(New MethodInvoker(AddressOf Lancer_Hector))
     End Sub
 
     'Point d'arrêt sur une adresse (hexa) ou un symbole
@@ -274,6 +285,7 @@ Partial Public Class MainForm
         Proc.regPC = Conv_Strg_To_Int(Adresses.TextAdr_PC.Text)
         If Adresses.CheckSP.Checked Then Proc.regSP = Conv_Strg_To_Int(Adresses.TextAdr_SP.Text)
         If Adresses.TextAdr_B.Text <> "" Then Adr_Break_Hector = Cherche_Symbole(Adresses.TextAdr_B.Text)
+        If Debuggage Then Affichage_Debug(True)
     End Sub
 
     'Assemble une source avec PASMO puis charge ses symboles
@@ -297,6 +309,7 @@ Partial Public Class MainForm
         End If
         MsgBox("Binaire : " & Base & ".bin", , "PASMO")
         Charge_Symbol(Base & ".sym")
+        If Debuggage Then Affichage_Debug(True)
     End Sub
 
     Private Sub HelpPASMOToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HelpPASMOToolStripMenuItem.Click
@@ -330,6 +343,7 @@ Partial Public Class MainForm
     Private Sub ToolStripMenuResetHec_Click(sender As Object, e As EventArgs) Handles ToolStripMenuResetHec.Click
         Proc.Z80Reset(local_tstates, TstatesPerInterrupt)
         Reset_Hector()
+        If Debuggage Then Affichage_Debug(True)
     End Sub
 
     Private Sub ToolStripMenuResetD2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuResetD2.Click

@@ -11,7 +11,14 @@ Public Class Trans_Txt_For
         .Filter = "Fichier Texte| *.txt"
         }
         If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim NomFichier, Ligne, Chaine_temp, Mot_Sortie As String
+        Traduit(ofd.FileName)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the text file NomFichier as Forth screens into the .FOR file of the same name.
+    ''' </summary>
+    Friend Sub Traduit(ByVal NomFichier As String)
+        Dim Ligne, Chaine_temp, Mot_Sortie As String
         Dim Lg, pt, holdlg As Integer
         Dim Commentaire, Texte As Boolean
         Dim srm As StreamReader
@@ -19,7 +26,6 @@ Public Class Trans_Txt_For
         Dim place As Integer
         Dim Ecran As Integer
 
-        NomFichier = ofd.FileName
         Mot_Sortie = Microsoft.VisualBasic.Left(NomFichier, NomFichier.LastIndexOf("."))
         Mot_Sortie = Mot_Sortie + ".FOR"
 
@@ -128,7 +134,7 @@ Public Class Trans_Txt_For
         If MsgBox("Done !" & vbCrLf & " On la charge dans VBHector ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             MainForm.Magneto.Init_Cassette(Mot_Sortie)
             MainForm.Nom_K7 = Mot_Sortie
-            MainForm.ToolStripStatus_K7.Text = "K7 : " & Microsoft.VisualBasic.Right(Mot_Sortie, Mot_Sortie.Length - InStrRev(Mot_Sortie, "\")) & " "
+            MainForm.ToolStripStatus_K7.Text = "K7 : " & Path.GetFileName(Mot_Sortie) & " "
             My.Settings.File_K7 = Mot_Sortie
         End If
 

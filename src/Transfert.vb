@@ -313,7 +313,8 @@ Public Class Transfert
     End Sub
 
     Private Sub Button_Quit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Quit.Click
-        Me.Visible = False
+        ' Closing ends the dialog; under Mono, hiding it would leave the main window disabled.
+        Me.Close()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -321,16 +322,16 @@ Public Class Transfert
         With OFD
             .InitialDirectory = "C:\MinGW\MESS\Cassette"
             .Title = "Choisir un fichier source K7"
-            .Filter = "Fichiers cassette HECTOR (*.k7)|*.k7"
+            .Filter = "Fichiers cassette HECTOR (*.k7)|*.k7;*.K7"
             .ShowDialog()
         End With
 
         If Err.Number = 32755 Then
             End
         End If
-        ' Cancelling leaves FileName empty, and End then terminates the whole application.
+        ' Cancelling leaves FileName empty: nothing is chosen (End would close the emulator too).
         If Len(OFD.FileName) = 0 Then
-            End
+            Exit Sub
         End If
 
         sFile = OFD.FileName

@@ -1,8 +1,8 @@
 Public Class hmd_Main
 
     Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles ButtonQuit.Click
-        ' Hides the form rather than closing it, so the loaded image stays in memory.
-        Me.Visible = False
+        ' Closing ends the dialog; under Mono, hiding it would leave the main window disabled.
+        Me.Close()
     End Sub
 
     Dim hmd_name As String
@@ -174,7 +174,7 @@ Public Class hmd_Main
         Dim adr, List, Col_character As String
         Dim FIC As System.IO.FileInfo
 
-        openFileDialogueHMD.Filter = "Fichier cassette| *.k7"
+        openFileDialogueHMD.Filter = "Fichier cassette| *.k7;*.K7"
         openFileDialogueHMD.FileName = "basic3x_hrx.k7"
         If openFileDialogueHMD.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FIC = New System.IO.FileInfo(openFileDialogueHMD.FileName)

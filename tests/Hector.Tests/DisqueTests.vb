@@ -8,15 +8,15 @@ Public Class DisqueTests
 
     Private Shared ReadOnly Tous As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    ' Remplit une image disquette (octet i = i * 7 + i \ 512) et l'ouvre comme le menu
-    Private Shared Function Image(taille As Integer, lecteur As Byte) As String
+    ' Fait une image disquette (octet i = i * 7 + i \ 512) et l'ouvre comme le menu
+    Private Shared Sub Image(taille As Integer, lecteur As Byte)
         Dim b(taille - 1) As Byte
         For i = 0 To taille - 1 : b(i) = CByte((i * 7 + i \ 512) And 255) : Next
         Dim nom = IO.Path.GetTempFileName()
         IO.File.WriteAllBytes(nom, b)
         If lecteur = 0 Then F.Ouvre_Disquette(nom, 0, H.uPD765.DiskA_type) Else F.Ouvre_Disquette(nom, 1, H.uPD765.DiskB_type)
-        Return nom
-    End Function
+        IO.File.Delete(nom)
+    End Sub
 
     ' Le formulaire par défaut du programme (celui de MainForm.X)
     Private Shared Function F() As H.MainForm
@@ -24,7 +24,7 @@ Public Class DisqueTests
         Return p.GetType().GetProperty("MainForm").GetValue(p)
     End Function
 
-    ' Programme Hector (octets de pasmo), sa requête en 0100h (nombre d'octets puis les octets) et ses données en 5001h, puis les
+    ' Programme Hector (octets de pasmo) en 0, sa requête en 0100h, ses données en 5001h, puis les
     ' deux Z80 pas à pas comme Run_Hector : une instruction Hector, puis Run_Disc2. Fin quand
     ' 4FFFh passe à 1.
     Private Shared Sub Lance(programme As String, requete() As Byte, disc2 As Boolean, Optional donnees() As Byte = Nothing)
@@ -36,13 +36,10 @@ Public Class DisqueTests
         Dim run_disc2 = GetType(H.MainForm).GetMethod("Run_Disc2", Tous)
         Dim forme = F()
         If disc2 Then
-            ' le microcode de remplacement, sorti par la construction à côté de Hector.exe
+            ' le microcode de remplacement, sorti par la construction à côté de Hector.exe (src/bin)
             Dim d = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Dim rom As String = IO.Path.Combine(d.FullName, "D800K.BIN")
-            While Not IO.File.Exists(rom)
-                d = d.Parent
-                If IO.File.Exists(IO.Path.Combine(d.FullName, "src", "Hector.vbproj")) Then rom = IO.Directory.GetFiles(IO.Path.Combine(d.FullName, "src", "bin"), "D800K.BIN", IO.SearchOption.AllDirectories)(0)
-            End While
+            While Not IO.File.Exists(IO.Path.Combine(d.FullName, "src", "Hector.vbproj")) : d = d.Parent : End While
+            Dim rom = IO.Directory.GetFiles(IO.Path.Combine(d.FullName, "src", "bin"), "D800K.BIN", IO.SearchOption.AllDirectories)(0)
             Array.Clear(H.Disc2.MemROM, 0, H.Disc2.MemROM.Length)
             IO.File.ReadAllBytes(rom).CopyTo(H.Disc2.MemROM, 0)
             forme.TstatesPerInterruptDisc = 1000000000000L
@@ -60,6 +57,8 @@ Public Class DisqueTests
         Assert.Fail("le programme Hector n'a pas fini")
     End Sub
 
+    ' Envoie sur F0h-F2h les n octets de la requête (n en 0100h) et, pour 02h, les 512 octets de
+    ' 5001h ; reçoit l'état en 5000h et, pour 01h bon, 512 octets en 5001h.
     Private Const Prog_Disc2 As String = "31008021000146237ecd4b002310f92101500100023a0101fe02200a7ecd4b00230b78b120f6cd5e00320050b720163a01013d2010210150010002cd5e0077230b78b120f63e0132ff4f76f5dbf2e62020faf1d3f03e02d3f23e06d3f2c9dbf2e61028fadbf1c9"
 
     <Fact>
@@ -87,6 +86,7 @@ Public Class DisqueTests
         Dim sauve = IO.Path.GetTempFileName()
         GetType(H.MainForm).GetMethod("Sauve_disquette", Tous).Invoke(F(), New Object() {sauve, CByte(1), H.uPD765.DiskB_type})
         Dim b = IO.File.ReadAllBytes(sauve)
+        IO.File.Delete(sauve)
         Assert.Equal(737280, b.Length)
         For i = 0 To 511 : Assert.Equal(donnees(i), b(4608 + 3 * 9216 + 2 * 512 + i)) : Next
         Dim suivant = 4608 + 3 * 9216 + 3 * 512 ' le secteur suivant est intact
@@ -100,7 +100,8 @@ Public Class DisqueTests
         For i = 0 To 645119 : b(i) = CByte((i * 7 + i \ 512) And 255) : Next
         b.CopyTo(H.WD1793.Fd, 0)
         H.WD1793.Init_WD()
-        ' face 1, piste 2, secteur 3 (de 1 à 9) : 4608 + 2 * 9216 + 2 * 512
+        ' Port 8 (face), D0h, restore, seek, secteur, lecture en 5000h tant que BUSY ; demande en
+        ' 0100h : face 1, piste 2, secteur 3 (de 1 à 9), en 4608 + 2 * 9216 + 2 * 512
         Lance("3100803a000107070707f620d3083ed0d304afd3043a0101d3073e10d3043a0201d3063e80d304210050db040f30090f30f8db07772318f23e0132ff4f76", {1, 2, 3}, False)
         For i = 0 To 511 : Assert.Equal(b(4608 + 2 * 9216 + 2 * 512 + i), H.Hector.mem_P0(&H5000 + i)) : Next
         Assert.Equal(0, H.Hector.mem_P0(&H5200))
