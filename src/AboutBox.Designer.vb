@@ -20,7 +20,6 @@ Partial Class AboutBox
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.LabelTitre = New System.Windows.Forms.Label()
-        Me.LabelVersion = New System.Windows.Forms.Label()
         Me.LabelTexte = New System.Windows.Forms.Label()
         Me.ButtonGPL = New System.Windows.Forms.Button()
         Me.OK_Button = New System.Windows.Forms.Button()
@@ -34,15 +33,9 @@ Partial Class AboutBox
         Me.LabelTitre.Name = "LabelTitre"
         Me.LabelTitre.Text = "Emulateur Hector"
         '
-        'LabelVersion
-        '
-        Me.LabelVersion.AutoSize = True
-        Me.LabelVersion.Location = New System.Drawing.Point(14, 40)
-        Me.LabelVersion.Name = "LabelVersion"
-        '
         'LabelTexte
         '
-        Me.LabelTexte.Location = New System.Drawing.Point(14, 62)
+        Me.LabelTexte.Location = New System.Drawing.Point(14, 44)
         Me.LabelTexte.Name = "LabelTexte"
         Me.LabelTexte.Size = New System.Drawing.Size(330, 70)
         Me.LabelTexte.Text = "Emulation des Hector HR+, HRX, MX40, MX80, Mini-disque et HectorDuino, avec le Disc 2, les circuits son (AY-3-8912, SN76477, MEA8000), la cassette, l'imprimante et le debugger." & vbCrLf & "Logiciel libre sous licence GPL."
@@ -73,7 +66,6 @@ Partial Class AboutBox
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(358, 178)
         Me.Controls.Add(Me.LabelTitre)
-        Me.Controls.Add(Me.LabelVersion)
         Me.Controls.Add(Me.LabelTexte)
         Me.Controls.Add(Me.ButtonGPL)
         Me.Controls.Add(Me.OK_Button)
@@ -90,7 +82,6 @@ Partial Class AboutBox
     End Sub
 
     Friend WithEvents LabelTitre As System.Windows.Forms.Label
-    Friend WithEvents LabelVersion As System.Windows.Forms.Label
     Friend WithEvents LabelTexte As System.Windows.Forms.Label
     Friend WithEvents ButtonGPL As System.Windows.Forms.Button
     Friend WithEvents OK_Button As System.Windows.Forms.Button

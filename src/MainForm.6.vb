@@ -255,9 +255,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DebugAvancéToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DebugAvancéToolStripMenuItem.Click
+        Dim Arrete As Boolean = Debuggage
         Dim FormAdvDebug As New AdvDebug
         FormAdvDebug.ShowDialog()
+        If Debuggage Then Changement_Taille()
         Mise_a_jour_controles()
+        ' Debug levé alors que la machine était arrêtée : elle repart
+        If Arrete And Not Debuggage Then BeginInvoke(New MethodInvoker(AddressOf Lancer_Hector))
     End Sub
 
     Private Sub Bp_Chrg_Symbl_Click(sender As Object, e As EventArgs) Handles Bp_Chrg_Symbl.Click

@@ -21,7 +21,7 @@ Public Class DebuggerTests
     Public Sub New()
         Dim mp As Object = GetType(H.MainForm).Assembly.GetType("Hector.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         F = mp.GetType().GetProperty("MainForm").GetValue(mp)
-        If Not F.Visible Then F.Show() ' Hard_Reset au chargement
+        GetType(H.MainForm).GetMethod("Hard_Reset", Tous).Invoke(F, Nothing) ' comme au chargement de la fenêtre
         IO.Directory.CreateDirectory(Dossier)
         IO.File.WriteAllText(Fichier("essai.asm"), Source)
     End Sub
