@@ -250,7 +250,8 @@ Public Class Convertisseur
                                     Trace.AppendText("erreur de +4 couleurs !" & Chr(13))
                                     Dim MyAnswer As MsgBoxResult = MsgBox("On continu ?", MsgBoxStyle.YesNo, "Erreur plus de 4 couleurs sur image !")
                                     If MyAnswer = MsgBoxResult.No Then
-                                        FichierSon.Close() : MyStream.Close() : Exit Sub
+                                        If Not Flag_Son Then FichierSon.Close()
+                                        MyStream.Close() : Exit Sub
                                     End If
                                 End If
                         End Select

@@ -236,12 +236,12 @@ Partial Public Class MainForm
     Private Sub ButtonDessass_Click(sender As Object, e As EventArgs) Handles ButtonDessass.Click, NouvelleAdresseDessassemblageToolStripMenuItem.Click
         Dim Adresse As String = InputBox("Adresse de désassemblage pour le " & ComboZ80.Text & " :" & vbCr & vbCr & "Adresse en Hexadécimal ou symbole, svp.", "Désassemblage...", "")
         If Adresse = "" Then Exit Sub
-        If ComboZ80.Text = "Z80 Hector" Then
-            Proc.regPC = Cherche_Symbole(Adresse)
-        Else
-            Proc_Disc2.regPC = Cherche_Symbole(Adresse)
-        End If
-        Affichage_Debug(True)
+        ' Le PC sert de curseur au désassemblage : il est remis après l'affichage
+        Dim cpu As Z80 = If(ComboZ80.Text = "Z80 Hector", Proc, Proc_Disc2)
+        Dim PC_Garde As Integer = cpu.regPC
+        cpu.regPC = Cherche_Symbole(Adresse)
+        Affichage_Debug(False)
+        cpu.regPC = PC_Garde
     End Sub
 
     Private Sub DéplierLaPageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DéplierLaPageToolStripMenuItem.Click

@@ -1,4 +1,4 @@
-// Fichier : User32.dll (-lX11 -lpthread)
+// Fichier : User32.dll (-lX11 -lpthread -Wl,-z,nodelete)
 /*
  * Remplaçant de la bibliothèque Windows User32.dll pour Mono sous Linux.
  * Le programme n'en appelle que GetAsyncKeyState (MainForm.vb, Clavier2 dans MainForm.4.vb) :

@@ -164,6 +164,23 @@ Public Class DebuggerTests
     End Sub
 
     <Fact>
+    Public Sub Autre_adresse_de_desassemblage_garde_le_PC()
+        For i = &H6030 To &H6050
+            H.Hector.MemW(i, 0) ' NOP
+        Next
+        F.Proc.regPC = &H6040
+        Clic("ButtonDessass_Click", Sub(d)
+                                        For Each c As Control In d.Controls
+                                            If TypeOf c Is TextBox Then c.Text = "6044"
+                                        Next
+                                    End Sub)
+        Assert.Matches("(?m)^6044 .{8}>NOP", F.Desass.Text)
+        Assert.Equal(&H6040, F.Proc.regPC)
+        Clic("ButtonStep_Click")
+        Assert.Equal(&H6041, F.Proc.regPC)
+    End Sub
+
+    <Fact>
     Public Sub Dump_machine_sauve_puis_restitue()
         H.Hector.mem_P0(&H5000) = &H12 : H.Hector.mem_H(&HC000) = &H34
         Clic("ToolStripMenuSauveDump_Click", Sub(d) Chemin(d, Fichier("m1.DMP")))
