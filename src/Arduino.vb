@@ -202,7 +202,8 @@ Public Module Arduino
             Case 6
                 If Envoi_Octet(AdrH) Then Pas_Fonction += 1
             Case 7
-                If Envoi_Octet(AdrL) Then Pas_Fonction += 1
+                ' Un fichier vide n'a pas d'octet à envoyer : l'étape 8 est sautée
+                If Envoi_Octet(AdrL) Then Pas_Fonction += If(Fichier.Length = 0, 2, 1)
                 Adr = 0
             Case 8
                 If Envoi_Octet(Fichier(Pointeur)) Then
@@ -251,9 +252,9 @@ Public Module Arduino
                 Len = MainForm.Conv_Strg_To_Int(Param_Fonction(3))
                 LENH = Len >> 8
                 LENL = Len And &HFF
-                ' Adr + Len must stay at most 65535. The block below is still sized even when this
-                ' error path is chosen.
-                If Len + Adr > 65535 Then Pas_Fonction = 99
+                ' Adr + Len must stay at most 65536, so the block ends at FFFF at the latest. The
+                ' block below is still sized even when this error path is chosen.
+                If Len + Adr > 65536 Then Pas_Fonction = 99
                 ReDim Bloc(0 To Len - 1)
             Case 1
                 Dim mess As Byte
@@ -266,7 +267,8 @@ Public Module Arduino
             Case 4
                 If Envoi_Octet(AdrH) Then Pas_Fonction += 1
             Case 5
-                If Envoi_Octet(AdrL) Then Pas_Fonction += 1
+                ' Une longueur nulle n'a pas d'octet à lire : l'étape 6 est sautée
+                If Envoi_Octet(AdrL) Then Pas_Fonction += If(Len = 0, 2, 1)
                 Adr = 0
             Case 6
                 ' Lit_Octet fills the array element directly through its ByRef argument.
@@ -479,7 +481,8 @@ Public Module Arduino
                     fichier = System.IO.Directory.GetFileSystemEntries(Directory & Local_Dir, "*.*", System.IO.SearchOption.TopDirectoryOnly)
                 Catch
                     ReDim fichier(0)
-                    fichier(0) = "error"
+                    ' Préfixé comme les vraies entrées, pour que l'étape 2 n'en garde que "error"
+                    fichier(0) = Directory & Local_Dir & "error"
                 End Try
                 Pas_Fonction += 1
                 Pointeur = -1
@@ -571,6 +574,7 @@ Public Module Arduino
                     Pas_Fonction += 1
                     Try
                         Bloc = FileIO.FileSystem.ReadAllBytes(Chemin_SD(Param_Fonction(1)))
+                        If Bloc.Length = 0 Then Pas_Fonction += 1 ' fichier vide : rien à afficher
                     Catch
                         Pas_Fonction = 98
                     End Try
@@ -1342,9 +1346,11 @@ Public Module Arduino
         Index = 0
         Dim d As Byte = 0
         Dim raz As Boolean = True
-        ' Recup_Caractere keeps its counter in a local Static, reachable only through its reset
-        ' argument.
+        ' Recup_Caractere, Ecrit_Phrase and Pen keep their counters in local Statics, reachable
+        ' only through their reset argument.
         Recup_Caractere(d, raz)
+        Ecrit_Phrase("", raz)
+        Pen(0, raz)
         Pointeur = 0
         Disc2_data_w_ready = False
         Disc2_data_r_ready = False
@@ -1388,10 +1394,11 @@ Public Module Arduino
     ''' Writes a string with no line end. Its counters are its own, but it drives Ecrit_Caractere,
     ''' so the same Phrase must be passed on every call until it returns True.
     ''' </summary>
-    Private Function Ecrit_Phrase(ByRef Phrase As String) As Boolean    ' Renvoie true quand l'ecriture est terminée
+    Private Function Ecrit_Phrase(ByRef Phrase As String, Optional ByRef Reset As Boolean = False) As Boolean    ' Renvoie true quand l'ecriture est terminée
         Static PAS_SP As Integer = 0
         Static n As Integer = 0
         Dim TRAITEMENT As Boolean = False
+        If Reset Then PAS_SP = 0 : Return True
         Ecrit_Phrase = False
         Select Case PAS_SP
             Case 0
@@ -1497,9 +1504,10 @@ Public Module Arduino
     ''' Same two-byte pattern as Ecrit_Caractere, with message &amp;HB followed by the colour
     ''' number.
     ''' </summary>
-    Private Function Pen(ByVal Color As Byte) As Boolean
+    Private Function Pen(ByVal Color As Byte, Optional ByRef Reset As Boolean = False) As Boolean
         Static PAS_SP As Integer = 0
         Dim TRAITEMENT As Boolean = False
+        If Reset Then PAS_SP = 0 : Return True
         Select Case PAS_SP
             Case 0
                 If Disc2_data_w_ready = False Then PAS_SP += 1 Else Pen = False

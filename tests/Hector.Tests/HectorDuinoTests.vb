@@ -134,6 +134,15 @@ Public Class HectorDuinoTests
         liste.Sort()
         Assert.Equal({"JEUX", "LISEZMOI.TXT", "PROG.BIN"}, liste.ToArray())
         Assert.Equal(">_", e(i + 6))
+        ' "cd no" vers un dossier absent puis "dir" : C (4, 7), D, espace (0, 1), N (5, 4), O (5, 3)
+        Dim t = {4, 7, 4, 6, 0, 1, 5, 4, 5, 3, 0, 2, 4, 6, 4, 1, 5, 0, 0, 2}
+        For k = 0 To t.Length - 1 Step 2
+            Tape(t(k), t(k + 1))
+        Next
+        Trames(30)
+        e = Ecran()
+        i = e.LastIndexOf(">dir")
+        Assert.Equal({"Execution de la commande DIR", "error", "", ">_"}, e.GetRange(i + 1, 4).ToArray())
         IO.Directory.Delete(SD, True)
     End Sub
 End Class
