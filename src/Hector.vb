@@ -47,6 +47,11 @@ Public Module Hector
     Public Enregistre_K7 As Boolean = False
     Private Enregistre_en_cours As Boolean = False
     Private Position_Enregistre As Integer
+    ' Octet en cours de réception, nombre de ses bits reçus et premier front descendant déjà vu,
+    ' pour l'enregistrement K7 : remis à zéro au départ de chaque enregistrement.
+    Private current_byte As Byte = &H0
+    Private cpt_recep_bit As Byte = 0
+    Private Etat As Boolean = False
     Private Const Phase_ON As Short = 16300
     Private Const Phase_OFF As Short = -16300
     Public SON_WAVEOUT As Short
@@ -221,15 +226,16 @@ Public Module Hector
                         ReDim WAVEOUT(100000000)
                     Else
                         ReDim K7OUT(100000000)
+                        current_byte = 0 : cpt_recep_bit = 0 : Etat = False
                     End If
                 End If
 
                 If (Value And &H80) <> (Son_Enr And &H80) Then
                     Dim tps As Integer
                     ' The counter wraps after 127 back to 0, so an edge that spans the wrap is
-                    ' measured through it. Example: last edge at 120 and now 5 gives 127 - 120 + 5
-                    ' = 12 ticks.
-                    If m_CK_signal < Son_Enr_last Then tps = 127 - Son_Enr_last + m_CK_signal Else tps = m_CK_signal - Son_Enr_last
+                    ' measured through it. Example: last edge at 120 and now 5 gives 128 - 120 + 5
+                    ' = 13 ticks.
+                    If m_CK_signal < Son_Enr_last Then tps = 128 - Son_Enr_last + m_CK_signal Else tps = m_CK_signal - Son_Enr_last
                     Son_Enr_last = m_CK_signal
                     If Enregistre_WAV Then
                         ' A nonzero bit 7 is passed as True.
@@ -315,10 +321,6 @@ Public Module Hector
 
     Private Sub Remplir_bit_K7(ByVal State As Boolean, ByVal Time As Integer)
 
-        Static current_byte As Byte = &H0
-        Static cpt_recep_bit As Byte = 0
-        Static Etat As Boolean = False
-
         Dim bit_recep As Byte = &H0
         Dim valid_bit As Boolean = False
 
@@ -338,8 +340,8 @@ Public Module Hector
                     End If
             End Select
 
-            ' Etat is False only until the first falling edge. That edge has no earlier reference,
-            ' so it is skipped. Etat is never cleared after that.
+            ' Etat is False only until the first falling edge of the recording. That edge has no
+            ' earlier reference, so it is skipped.
             If valid_bit = True And Etat = True Then
 
                 current_byte = current_byte Or bit_recep
@@ -448,7 +450,7 @@ Public Module Hector
             FilePut(file_no, Subchunk2Size) 'Taille des données
             'Fin de l'entete
 
-            ReDim Preserve WAVEOUT(Position_Enregistre + 10)
+            ReDim Preserve WAVEOUT(Position_Enregistre + 4)
 
             FilePut(file_no, WAVEOUT)
             FileClose(file_no) 'Ferme le fichier...
@@ -948,7 +950,10 @@ Public Module Hector
             ' Réinitialiser la région de l'image pour permettre de dessiner au-delà du cadre arrondi
             g.ResetClip()
             ' Dessiner le cadre arrondi autour de l'image
-            g.DrawPath(New Pen(g_black, 1), cheminArrondi)
+            Dim Crayon As New Pen(g_black, 1)
+            g.DrawPath(Crayon, cheminArrondi)
+            Crayon.Dispose()
+            cheminArrondi.Dispose()
         End Using
         ' Retourner l'image résultante
         Return bmpResultat

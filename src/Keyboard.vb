@@ -266,6 +266,7 @@ Public Class Keyboard
                 e.Graphics.DrawLine(MyPen, MainForm.Key(ToucheX, ToucheY).Droit, MainForm.Key(ToucheX, ToucheY).bas, MainForm.Key(ToucheX, ToucheY).Gauche, MainForm.Key(ToucheX, ToucheY).bas)
             End If
             MyPen.Dispose()
+            g.Dispose()
         End If
 
         'TEXT
@@ -307,6 +308,7 @@ Public Class Keyboard
         Next
         MyFont.Dispose()
         MyBrush.Dispose()
+        DrawFormat.Dispose()
     End Sub
     Private Sub ButtonOK_Click(sender As System.Object, e As System.EventArgs) Handles ButtonOK.Click
         Me.Close()

@@ -91,6 +91,13 @@ Partial Public Class MainForm
 
         If True Or Z80_Lance_Hector = False Then
 
+            ' À la reprise après un arrêt du debugger, ceux de l'appel précédent sont libérés.
+            If Not IsNothing(_dev) Then
+                _secondaryBuffer.Dispose()
+                _primaryBuffer.Dispose()
+                _dev.Dispose()
+                Notification_Sound.Dispose()
+            End If
             _dev = New SharpDX.DirectSound.DirectSound()
             _dev.SetCooperativeLevel(Me.Handle, CooperativeLevel.Priority)
 
@@ -571,7 +578,8 @@ Partial Public Class MainForm
         ofd.Filter = ("Cassette Image Files (*.K7, *.FOR)|*.K7;*.FOR;*.k7;*.for")
         ofd.Title = ("Choisir un fichier K7 classique ou FORTH")
         ofd.ShowDialog()
-        ' Cancelling leaves FileName empty, which also empties Nom_K7, and nothing is loaded.
+        ' Cancelling leaves FileName empty: nothing is loaded and the current tape stays.
+        If Len(ofd.FileName) = 0 Then Exit Sub
         Nom_K7 = ofd.FileName
         If Len(Nom_K7) Then
             Magneto.Init_Cassette(Nom_K7)

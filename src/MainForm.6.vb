@@ -447,6 +447,8 @@ Partial Public Class MainForm
             Strg_Dump += Caractere_hex4(AdrD) & "-"
             For i = 0 To 7
                 AdrD = yp * 8 + i + AdresseBaseDump
+                ' La dernière ligne s'arrête à FFFF quand l'adresse de départ n'est pas multiple de 8.
+                If AdrD > 65535 Then Exit For
 
                 If ModeHector Then
                     ' In Hector mode, addresses below 49152 always read mem_P0. From 49152 up they

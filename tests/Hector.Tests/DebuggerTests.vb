@@ -180,6 +180,20 @@ Public Class DebuggerTests
         Assert.Equal(&H6041, F.Proc.regPC)
     End Sub
 
+    ' Dump depuis FFFB : une seule ligne, arrêtée à FFFF
+    <Fact>
+    Public Sub Dump_en_haut_de_la_memoire()
+        For a = &HFFFB To &HFFFF
+            H.Hector.mem_P0(a) = &H41 + a - &HFFFB
+        Next
+        Clic("ButtonDump_Click", Sub(d)
+                                     For Each c As Control In d.Controls
+                                         If TypeOf c Is TextBox Then c.Text = "FFFB"
+                                     Next
+                                 End Sub)
+        Assert.Equal("FFFB- 41 42 43 44 45 <-> ABCDE" & vbCrLf, GetType(H.MainForm).GetField("Strg_Dump", Tous).GetValue(F))
+    End Sub
+
     <Fact>
     Public Sub Dump_machine_sauve_puis_restitue()
         H.Hector.mem_P0(&H5000) = &H12 : H.Hector.mem_H(&HC000) = &H34

@@ -114,4 +114,33 @@ Public Class FirmwareTests
         Assert.Equal(&H4800, Proc.regSP)
         Assert.False(Forme.Magneto.MotorON)
     End Sub
+
+    ' Bit 7 de 1000h haut pendant n lectures de 3000h (le compteur du magnétophone), puis front descendant
+    Private Shared Sub Impulsion(n As Integer)
+        Global.Hector.Hector.MemW(&H1000, &HC0)
+        For i = 1 To n : Global.Hector.Hector.MemR(&H3000) : Next
+        Global.Hector.Hector.MemW(&H1000, &H40)
+        For i = 1 To 4 : Global.Hector.Hector.MemR(&H3000) : Next
+    End Sub
+
+    ' Enregistrement K7 (moteur en bit 6) : front sans référence, puis 6 lectures pour un 0 et 12 pour
+    ' un 1. Le premier enregistrement finit sur 3 bits de trop ; le second repart d'un octet vide.
+    <Fact>
+    Public Sub Deux_enregistrements_K7()
+        Dim En_Cours = GetType(Global.Hector.Hector).GetField("Enregistre_en_cours", BindingFlags.Static Or BindingFlags.NonPublic)
+        Global.Hector.Hector.Enregistre_K7 = True
+        Try
+            For Each reste In {3, 0}
+                En_Cours.SetValue(Nothing, False) ' fin de l'enregistrement précédent, sans sa fenêtre
+                Global.Hector.Hector.MemW(&H1000, &H40)
+                Impulsion(6)
+                For b = 0 To 7 : Impulsion(If(((&HA5 >> b) And 1) = 1, 12, 6)) : Next
+                For b = 1 To reste : Impulsion(12) : Next
+                Assert.Equal(CByte(&HA5), Global.Hector.Hector.K7OUT(0))
+            Next
+        Finally
+            En_Cours.SetValue(Nothing, False)
+            Global.Hector.Hector.Enregistre_K7 = False
+        End Try
+    End Sub
 End Class
