@@ -251,11 +251,10 @@ Public Module WD1793
     End Sub
     Private Sub Seek()
         ' The target track comes from the data register, which wd17xx_data_w sets on every byte.
-        R_Track = R_Data
-        ' Tracks 0 to 68 are accepted. Above that, SEEK_ERROR is set.
-        If R_Track < 69 Then
-            Actual_Step_Direction = (R_Track < R_Track)
-            R_Track = R_Track
+        ' Tracks 0 to 68 are accepted. Above that, SEEK_ERROR is set and R_Track is kept.
+        If R_Data < 69 Then
+            Actual_Step_Direction = (R_Track < R_Data)
+            R_Track = R_Data
             Status = &H0
             Put_Bit(Status, TRACK_00, (R_Track = 0))
             Put_Bit(Status, DRQ, True)
@@ -278,7 +277,7 @@ Public Module WD1793
         If Sens = 1 Then
             R_Track += 1
             If R_Track < 69 Then
-                Actual_Step_Direction = (R_Track < R_Track)
+                Actual_Step_Direction = True
                 R_Track = R_Track
                 Status = &H0
                 Put_Bit(Status, TRACK_00, (R_Track = 0))

@@ -113,6 +113,17 @@ Public Class DisqueTests
         Assert.Equal(4, H.WD1793.wd17xx_status_r(0) And &H14)
         H.WD1793.wd17xx_command_w(&H60) ' déjà en piste 0 : elle y reste
         Assert.Equal(0, H.WD1793.wd17xx_track_r(0))
+        ' Step in puis step (U) : le step garde le sens du step in
+        H.WD1793.wd17xx_command_w(&H40)
+        H.WD1793.wd17xx_command_w(&H30)
+        Assert.Equal(2, H.WD1793.wd17xx_track_r(0))
+        ' D0h pendant une lecture : BUSY tombe et la commande suivante (restore) est prise
+        H.WD1793.wd17xx_command_w(&H80)
+        H.WD1793.wd17xx_data_r(0)
+        H.WD1793.wd17xx_command_w(&HD0)
+        Assert.Equal(0, H.WD1793.wd17xx_status_r(0) And 1)
+        H.WD1793.wd17xx_command_w(&H0)
+        Assert.Equal(0, H.WD1793.wd17xx_track_r(0))
     End Sub
 
     <Fact>
