@@ -91,11 +91,12 @@ Public Class Bin2K7
     Private Sub Lecture_Binary()
         Dim MonFichier As New IO.FileInfo(TextBox_Binary.Text)
 
-        F_Long = MonFichier.Length
-        If F_Long > 49151 Then
+        If MonFichier.Length > 49151 Then
             MsgBox("Taille de fichier trop importante ! sortie !", MsgBoxStyle.Exclamation, "Pas possible, trop gros")
+            Buff = Nothing ' rien de lu : l'appelant n'ajoute pas le bloc
             Exit Sub
         End If
+        F_Long = MonFichier.Length
         ' Lengths above 49151 have already returned; ReadAllBytes then replaces Buff with an array
         ' sized to the file.
         ReDim Buff(0 To F_Long - 1)
@@ -150,6 +151,7 @@ Public Class Bin2K7
                 ' Must run before the size calculation, since it replaces F_Long with the file
                 ' length.
                 Lecture_Binary()
+                If IsNothing(Buff) = True Then Exit Sub
                 Historik.AppendText("Bloc FF, @charg=" & MainForm.Caractere_hex4(Adr_Charg) & " Longueur=" & MainForm.Caractere_hex4(F_Long))
                 ' Each 256-byte slice of data carries one count byte in front. For 600 bytes: 2
                 ' full slices and 88 left, so 6 + 2*257 + 88 + 1 = 609 bytes.

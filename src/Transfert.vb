@@ -156,6 +156,8 @@ Public Class Transfert
         Label2.Text = "Phase 1 création des données"
 
         Lon = 0
+        ' Marge de synchro : 1010 périodes, ou le plus long blanc choisi (N + 1 périodes) s'il dépasse.
+        Dim Lg_marge As Integer = Math.Max(1010, Math.Max(Lg_trap_synchro_BT, Math.Max(Lg_trap_synchro_B, Lg_trap_synchro_BF)) + 1)
         Dim largeur As Integer = 1000000
         ReDim Preserve data(largeur + 1)
 
@@ -173,16 +175,16 @@ Public Class Transfert
             ' length.
             cpt_bloc += 1
 
-            ' Before each byte, keeps free at least two bytes of one-bits plus 1010 synchro
+            ' Before each byte, keeps free at least two bytes of one-bits plus Lg_marge synchro
             ' periods; with defaults that is 40*16 + 1010*66 = 67300 samples. Any gap written
-            ' after this byte has to fit in that headroom.
-            If Lon > largeur - (BS1 * 8 * 2) - (1010 * BSY) Then
+            ' after this byte has to fit in that headroom, so it grows by as many steps as needed.
+            While Lon > largeur - (BS1 * 8 * 2) - (Lg_marge * BSY)
                 largeur = largeur + 150000
                 ReDim Preserve data(largeur + 1)
 
                 ProgressBar1.Value = cpt_bloc
                 Application.DoEvents()
-            End If
+            End While
 
             FileGet(No_S, last_byte)
 

@@ -216,7 +216,7 @@ Public Class K7
             End If
             If Pointeur_Octet >= LenghtK7 Then
                 EtatK7 = 0
-                Liste_Bloc = Liste_Bloc & vbCrLf & vbCrLf & "Nombre de bloc de donnés lus :" & (Nb_Bloc + 1).ToString
+                Liste_Bloc = Liste_Bloc & vbCrLf & vbCrLf & "Nombre de bloc de donnés lus :" & If(Preambule, Nb_Bloc + 1, Nb_Bloc).ToString
             End If
         End If
 

@@ -203,7 +203,7 @@ Public Class hmd_Main
                 End If
             Next
             If count <> 0 Then
-                adr &= Caractere_hex4(i - 15) & "-" & List & vbCrLf
+                adr &= Caractere_hex4(i - count) & "-" & List & vbCrLf
             End If
             RichTextBox3.Text = adr
 
@@ -214,11 +214,12 @@ Public Class hmd_Main
         Dim I As Integer
         Dim dialog As New hmd_DialogNewDisc
         If dialog.ShowDialog() = DialogResult.OK Then
+            ReDim Entire_File(645119) ' une image ouverte avant peut être plus courte
             For I = 0 To 645119
                 ' Sectors 1 to 3 of track 0 are zeroed on both sides, which leaves an empty
                 ' directory and map. Every other byte is filled with &HE5.
                 If (I < Position(0, 0, 3, 512)) _
-                Or ((I >= Position(1, 0, 1, 0)) And (I <= Position(1, 0, 3, 512))) Then
+                Or ((I >= Position(1, 0, 1, 0)) And (I < Position(1, 0, 3, 512))) Then
                     Entire_File(I) = 0
                 Else
                     Entire_File(I) = &HE5
@@ -331,7 +332,7 @@ Public Class hmd_Main
 
         Do
             Lit_Bloc_K7()
-            If index_k7 = 0 Then
+            If index_k7 = Long_Bloc + 1 Then ' premier bloc lu
                 Add_Com("TOL Cassette :")
             End If
             Add_Com(vbCrLf)
@@ -496,7 +497,7 @@ Public Class hmd_Main
         For i As Integer = 0 To Pt_DOL - 2
             Ecrit_octet(Dol(i))
         Next
-        For i As Integer = 0 To Pt_DATA
+        For i As Integer = 0 To Pt_DATA - 1
             Ecrit_octet(Data_Disc(i))
         Next
     End Sub

@@ -62,6 +62,12 @@ Public Class OutilsTests
         ' Périodes de 66 (synchro), 40 (un) et 18 (zéro) échantillons : amorce 768, 3 octets, 81, 11 zéros
         Assert.Equal((768 * 66 + 166 + 232 + 144 + 81 * 66 + 11 * 18) * 2, Mot(40))
         Assert.Equal({32000, -32000}, {BitConverter.ToInt16(w, 44), BitConverter.ToInt16(w, 124)})
+        ' Blocs fixes de 822 octets nuls et amorce de 3000 cycles (plus que la marge de 1010) après chacun
+        IO.File.WriteAllBytes(Nom("t.k7"), New Byte(4 * 822 - 1) {})
+        f.RadioForth.Checked = True : f.TextBoxAmorce.Text = "3000"
+        Appel(f, "btnSinusMono8_Click")
+        w = IO.File.ReadAllBytes(Nom("t.wav"))
+        Assert.Equal((3000 * 66 + 4 * (822 * 8 * 18 + 3000 * 66) + 11 * 18) * 2, Mot(40))
     End Sub
 
     <Fact>
@@ -93,6 +99,11 @@ Public Class OutilsTests
         f.ComboBoxTypeBloc.SelectedIndex = 0
         f.TextBox_Adr_Charg.Text = "5000" : f.TextBox_Binary.Text = Nom("p.bin")
         Appel(f, "ButtonAjout_Click")
+        ' Fichiers trop gros (plus de 49151 octets, puis plus de 65535) : avertis, aucun bloc ajouté
+        For Each n In {50000, 70000}
+            IO.File.WriteAllBytes(Nom("g.bin"), New Byte(n - 1) {}) : f.TextBox_Binary.Text = Nom("g.bin")
+            Rep(DialogResult.OK, Sub() Appel(f, "ButtonAjout_Click"))
+        Next
         f.ComboBoxTypeBloc.SelectedIndex = 2
         f.TextBox_Adr_Lanc.Text = "5000" : f.TextBox_Adr_Pile.Text = "7000"
         Appel(f, "ButtonAjout_Click")
@@ -107,6 +118,7 @@ Public Class OutilsTests
     <Fact>
     Public Sub Disquette_HMD_creee_puis_K7_mise_en_place()
         Dim f As New H.hmd_Main
+        Fixe(f, "Entire_File", New Byte(40 * 9216 - 1) {})   ' image plus courte ouverte avant (40 pistes)
         Rep(DialogResult.OK, Sub() Appel(f, "Button2_Click"))   ' nouvelle disquette, noms FACE0/FACE1
         Assert.Contains("Nom disque: FACE0", f.RichTextBox2.Text)
         Dim k7 As Byte() = {5, 0, &H50, 3, 0, &HFF, 3, 1, 2, 3, 5, 0, &H50, 0, &H70, &HFD}
@@ -115,6 +127,7 @@ Public Class OutilsTests
         Assert.Contains("PROG.....BIN ->  512 octets", f.RichTextBox2.Text)
         ' Fichier 53 au 1er secteur libre (4) : enregistrements FCh, FAh puis données
         Dim d = CType(Membre(f, "Entire_File").GetValue(f), Byte())
+        Assert.Equal(645120, d.Length)
         Assert.Equal(53, d(512 + 403))
         Assert.Equal(New Byte() {&HFC, 0, &H50, 3, 0, 0, 0, &HFA, 0, &H70, 0, &H50, 1, 1, 2, 3}, d.Skip(3 * 512).Take(16))
     End Sub
