@@ -161,7 +161,7 @@ Public Class Convertisseur
         If Not Flag_Son Then
             FichierSon = New IO.FileStream(Name_Hec, IO.FileMode.Open)
             FichierSon.Position = 0
-            IndexSon = 0
+            IndexSon = 1024
         End If
 
         Label10.Visible = False
@@ -224,7 +224,7 @@ Public Class Convertisseur
             bmData = Bmp.LockBits(New Rectangle(0, 0, WidthBmp, HeightBmp), Imaging.ImageLockMode.ReadWrite, Imaging.PixelFormat.Format24bppRgb)
             Runtime.InteropServices.Marshal.Copy(bmData.Scan0, Pixel, 0, Pixel.Length)
             Bmp.UnlockBits(bmData)
-            Me.PictureBox1.Image = Bmp : System.Windows.Forms.Application.DoEvents()
+            Me.PictureBox1.Image?.Dispose() : Me.PictureBox1.Image = Bmp : System.Windows.Forms.Application.DoEvents()
 
 
             If CheckNb.Checked = False Then
@@ -520,7 +520,7 @@ Public Class Convertisseur
 
         ' The weights sum to 255, so the result is at most 254 and fits a Byte. For example, white
         ' gives 65025 >> 8 = 254.
-        Bb = ((76 * bleu) + (151 * vert) + (28 * rouge)) >> 8
+        Bb = ((28 * bleu) + (151 * vert) + (76 * rouge)) >> 8
         If Bb > Gamma Then Bb = 2 Else Bb = 0
         Return Bb
     End Function
@@ -624,9 +624,9 @@ Public Class Convertisseur
 
         LabelListBMP.Text = CheminListBMP
 
+        If IO.File.Exists(My.Settings.Fichier_SND) Then Name_Hec = My.Settings.Fichier_SND
         LabelHec.Text = Name_Hec
         LabelHec2.Text = Name_Hec
-        My.Settings.Fichier_SND = Name_Hec
 
         Flag_Hec = True
 
@@ -729,7 +729,8 @@ Public Class Convertisseur
     End Sub
 
     ''' <summary>
-    ''' IndexSon is shared with Pop_Son_Video. Each conversion sets it to 0 before its loop.
+    ''' IndexSon is shared with Pop_Son_Video. Each conversion sets it to 1024 before its loop, so the
+    ''' first call fills the buffer.
     ''' </summary>
     Private Function Pop_Son() As Byte
         Dim Temp As Byte
@@ -814,7 +815,7 @@ Public Class Convertisseur
         If Flag_Wav = False Then
             MsgBox("Chargez un WAV d'abord !") : Exit Sub
         End If
-        If Flag_Hec = False Then
+        If Flag_Hec = False Or Name_HecSon = "" Then
             MsgBox("Sélectionnez un fichier à écrire d'abord !") : Exit Sub
         End If
 
@@ -827,12 +828,12 @@ Public Class Convertisseur
         'Ouverture du Wav
         FichierSonSon = New IO.FileStream(Name_Wav, IO.FileMode.Open)
         'Affectation de la taille max necessaire
-        taille_total = FichierSonSon.Length
+        taille_total = Int((FichierSonSon.Length - 60) * FSW)
         ProgressBar1.Maximum = taille_total / 100
         ' The first 60 bytes of the WAV are skipped and the output also starts at offset 60; this
         ' routine never writes those 60 bytes.
         FichierSonSon.Position = 60              'Position au début des samples
-        IndexSon = 0
+        IndexSon = 1024
 
         FichierHec = New IO.FileStream(Name_HecSon, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None) 'Ouverture canal de sortie
         FichierHec.Position = 60
@@ -841,8 +842,8 @@ Public Class Convertisseur
         Temp_Val = TrackDi.Value / 100
         Resample = 5
 
-        ' Resample is fixed at 5, so one WAV value feeds 6 output samples. For example, a
-        ' 1000001-byte file allows 6000000 outputs.
+        ' Resample is fixed at 5, so one WAV value feeds 6 output samples. For example, 1000001
+        ' samples at the output rate allow 6000000 outputs.
         If Check1_6.Checked Then  'Re-échantillonne : une valeur du wav pour Resample + 1 samples produits Hec.
 
             taille_total = (taille_total - 1) * (Resample + 1)
@@ -862,7 +863,7 @@ Public Class Convertisseur
                 Temp_Byte = 0 : Y = 0
                 ' Temp carries its fraction over, so the source is consumed at exactly FSW per
                 ' output on average.
-                While Temp < 1 Or Y > 50
+                While Temp < 1
                     Temp_Byte += Pop_Son() : Temp += FSW : Y += 1
                 End While
                 Count += Y
@@ -911,6 +912,7 @@ Public Class Convertisseur
                     If Sigma >= 0 Then Octets(0) = 128 : Old = 110 Else Octets(0) = 0 : Old = -110
                 Case Encodage.DAMP
                     'Encodeur DAMP
+                    X = lu_val - 128 'Surainnage voice
                     If X >= Integ Then Octets(0) = 128 : Old = 127 Else Octets(0) = 0 : Old = -127
 
                     ' NumericDamp's minimum is 1, so the divisor is never zero. A value of 2

@@ -103,13 +103,14 @@ Public Class SpriteEditor
             Dim brush As New SolidBrush(Color.FromName(colorName))
             ' Si l'élément est sélectionné (c'est-à-dire l'élément actif)
             If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.LightGray), e.Bounds)
+                e.Graphics.FillRectangle(Brushes.LightGray, e.Bounds)
             Else
                 ' Si l'élément n'est pas sélectionné, dessine un fond blanc
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Bounds)
+                e.Graphics.FillRectangle(Brushes.White, e.Bounds)
             End If
             ' Dessine le nom de la couleur dans le combobox, avec cette couleur
             e.Graphics.DrawString(colorName, e.Font, brush, e.Bounds)
+            brush.Dispose()
             ' Dessine un rectangle de focus si l'élément est sélectionné
             e.DrawFocusRectangle()
             ' The labels show each combo's index in the colour list, 0..7.
@@ -431,12 +432,13 @@ Public Class SpriteEditor
 
             ' Charger le tableau de manière binaire
             Using fs As New IO.FileStream(filePath, IO.FileMode.Open)
+                If fs.Length < 4356 Then MsgBox("Ce fichier n'est pas un sprite !") : Exit Sub
                 Using bw As New IO.BinaryReader(fs)
                     ' This reads exactly the layout written by ButtonSave. The cells are shown
                     ' with the current XMax and YMax, whatever size the file was saved at.
                     For lig As Integer = 0 To 32
                         For col As Integer = 0 To 32
-                            Couleur(lig, col) = bw.ReadInt32  ' Lire chaque valeur binaire du fichier
+                            Couleur(lig, col) = bw.ReadInt32 And 3  ' Lire chaque valeur binaire du fichier
                         Next
                     Next
                 End Using
@@ -613,14 +615,14 @@ Public Class SpriteEditor
                     For col_bmp As Integer = 0 To width - 1
                         Dim offset2 As Integer = lig_bmp * nbByteToRead + (col_bmp \ 2)
                         Dim Octet As Byte = imageData(offset2)
-                        ' The palette index is stored unchanged, so the bitmap should only use
-                        ' entries 0..3 to match the four slots.
+                        ' Only the two low bits of the palette index are kept, so entries 0..3 give
+                        ' the four slots and higher entries wrap onto them.
                         Dim ColorIndex As Byte
                         If (col_bmp Mod 2) = 0 Then
                             ' In a 4-bit bitmap the high nibble holds the left pixel of the pair.
-                            ColorIndex = (Octet >> 4) And &HF
+                            ColorIndex = (Octet >> 4) And 3
                         Else
-                            ColorIndex = Octet And &HF
+                            ColorIndex = Octet And 3
                         End If
                         ' BMP rows are stored bottom-up, so file row 0 lands on grid row 32. For a
                         ' smaller sprite only the top-left corner of the bitmap shows.

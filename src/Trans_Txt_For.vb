@@ -64,9 +64,9 @@ Public Class Trans_Txt_For
                     ' Inside a colon definition --> must run in interpret mode, so it is wrapped
                     ' in "[" and the next screen resumes compiling with "] ". At place 20 this is
                     ' 70 spaces plus " [ -->", 76 chars.
-                    Chaine_temp = Microsoft.VisualBasic.Space(38 * (place - 18) - 6) & " [ -->"
+                    Chaine_temp = Microsoft.VisualBasic.Space(38 * (22 - place) - 6) & " [ -->"
                 Else
-                    Chaine_temp = Microsoft.VisualBasic.Space(38 * (place - 18) - 4) & " -->"
+                    Chaine_temp = Microsoft.VisualBasic.Space(38 * (22 - place) - 4) & " -->"
                 End If
                 swm.Write(Chaine_temp)
                 RichTextBoxFor.Text = RichTextBoxFor.Text & Chaine_temp
@@ -79,6 +79,8 @@ Public Class Trans_Txt_For
             ' This matches the "[ -->" condition, which never applies to the first screen.
             If place = 1 And Commentaire And Ecran <> 1 And Not Texte Then
                 Ligne = "] " & Ligne
+                Lg = Lg + 2
+                pt = Math.Ceiling(Lg / 38) * 38
             End If
 
             Chaine_temp = Microsoft.VisualBasic.Left(Ligne & Microsoft.VisualBasic.Space(38), pt)
@@ -124,7 +126,7 @@ Public Class Trans_Txt_For
 
         ' Pads the last screen with blank rows, in the file only. At place 5 this is 17*38 = 646
         ' spaces. No marker closes the last screen.
-        If place <> 21 Then
+        If place <> 22 Then
             pt = (22 - place) * 38
             Chaine_temp = Microsoft.VisualBasic.Space(pt)
             swm.Write(Chaine_temp)

@@ -76,6 +76,15 @@ Public Class OutilsTests
         Assert.Equal(": M1 1 ;".PadRight(38), s.Substring(24, 38))
         Assert.EndsWith(" -->", s.Substring(0, 822))
         Assert.Equal("Ecran No 2".PadRight(24) & ": M20 20 ;", s.Substring(822, 34))
+        ' Ligne double en 19 puis écran fermé en 21 ; ligne de 37 préfixée "] " dans la définition,
+        ' son ";" final la ferme ; fin du fichier en 21 : trois écrans pleins
+        Dim l = Enumerable.Repeat("1", 17).Concat({New String("2"c, 40)})
+        IO.File.WriteAllLines(Nom("g.txt"), {": A"}.Concat(l).Concat({New String("3"c, 36) & ";"}).Concat(Enumerable.Repeat(New String("4"c, 40), 9)).Concat({"5"}).Concat(l))
+        Rep(DialogResult.No, Sub() f.Traduit(Nom("g.txt")))
+        b = IO.File.ReadAllBytes(Nom("g.FOR")) : s = Txt(b, 0, b.Length)
+        Assert.Equal(3 * 822, s.Length)
+        Assert.Equal("Ecran No 2".PadRight(24) & "] " & New String("3"c, 36) & ";", s.Substring(822, 63))
+        Assert.Equal("Ecran No 3".PadRight(24) & "5 ", s.Substring(1644, 26))
     End Sub
 
     <Fact>
@@ -119,6 +128,21 @@ Public Class OutilsTests
         Assert.Equal(New Byte() {&HFC, 0, &H50, 3, 0, 0, 0, &HFA, 0, &H70, 0, &H50, 1, 1, 2, 3}, d.Skip(3 * 512).Take(16))
     End Sub
 
+    ' Pendant a, tape n dans la boîte d'ouverture de fichier (sous Mono, un Form) et la valide ;
+    ' toute autre fenêtre modale reçoit OK
+    Private Shared Sub Ouvre(n As String, a As Action)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       Dim z = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If z Is Nothing Then f.DialogResult = DialogResult.OK Else z.Text = n : f.AcceptButton.PerformClick()
+                                   Next
+                               End Sub
+            t.Start()
+            a()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Sprite_dessine_et_genere_ASM_Forth()
         Dim f As New H.SpriteEditor
@@ -134,6 +158,16 @@ Public Class OutilsTests
         f.RadioForth.Checked = True : Appel(f, "ButtonGenere_Click_1")
         Assert.StartsWith("DECIMAL" & vbCrLf & "0 1 " & vbCrLf & "192 0 " & vbCrLf, f.Result.Text)
         Assert.Contains("2 8 IMAGE  TEST", f.Result.Text)
+        ' BMP 32x32 en 4 bits aux entrées 5 et 15 de sa palette (ligne du haut en fin de fichier)
+        Dim bmp(14 + 511) As Byte : bmp(10) = 14 : bmp(14 + 31 * 16) = &H50 : bmp(15 + 31 * 16) = &HF
+        IO.File.WriteAllBytes(Nom("p.bmp"), bmp)
+        Ouvre(Nom("p.bmp"), Sub() Appel(f, "ButtonLoadBMP_Click"))
+        f.RadioAsm.Checked = True : Appel(f, "ButtonGenere_Click_1")
+        Assert.StartsWith(vbTab & "db 193, 0" & vbCrLf & vbTab & "db 0, 0" & vbCrLf, f.Result.Text)
+        ' Un fichier trop court pris par « Tous les fichiers » est refusé, le dessin reste
+        IO.File.WriteAllBytes(Nom("c.spr"), New Byte(99) {})
+        Ouvre(Nom("c.spr"), Sub() Appel(f, "ButtonLoad_Click"))
+        Assert.Equal(1, CType(Membre(f, "Couleur").GetValue(f), Integer(,))(1, 1))
     End Sub
 
     <Fact>
@@ -156,11 +190,25 @@ Public Class OutilsTests
         Fixe(f, "Flag_Wav", True) : Fixe(f, "Flag_Hec", True)
         f.NumericSource.Value = 16000 : f.Freq_Out.Value = 16000
         Rep(DialogResult.OK, Sub() Appel(f, "ButtonTrait_Click"))
-        ' 128 pour un bit haut, 0 pour un bas (les 1024 premiers viennent du tampon encore vide)
+        ' 128 pour un bit haut, 0 pour un bas, dès le premier échantillon
         Dim s = IO.File.ReadAllBytes(Nom("s.snd"))
         Assert.Equal(0, (s.Length - 60) Mod 1024)
-        Assert.All(s.Skip(60 + 1100).Take(1900), Sub(b) Assert.Equal(128, b))
-        Assert.All(s.Skip(60 + 3100).Take(900), Sub(b) Assert.Equal(0, b))
+        Assert.All(s.Skip(60).Take(2000), Sub(b) Assert.Equal(128, b))
+        Assert.All(s.Skip(60 + 2000).Take(2000), Sub(b) Assert.Equal(0, b))
+        ' Encodeur Damp : le même signal
+        f.RadioDamp.Checked = True
+        Rep(DialogResult.OK, Sub() Appel(f, "ButtonTrait_Click"))
+        Assert.All(IO.File.ReadAllBytes(Nom("s.snd")).Skip(60).Take(2000), Sub(b) Assert.Equal(128, b))
+        ' Sortie à 200 Hz : 80 octets lus par échantillon, 50 échantillons pour les 4000 du WAV
+        f.RadioBase.Checked = True : f.Freq_Out.Value = 200
+        Rep(DialogResult.OK, Sub() Appel(f, "ButtonTrait_Click"))
+        s = IO.File.ReadAllBytes(Nom("s.snd"))
+        Assert.Equal(60 + 1024, s.Length)
+        Assert.Equal(Enumerable.Repeat(CByte(128), 25).Concat(Enumerable.Repeat(CByte(0), 25)), s.Skip(60).Take(50))
+        ' Sans fichier à écrire choisi (le chargement du formulaire lève pourtant le drapeau) : refusé
+        Dim n As New H.Convertisseur
+        Fixe(n, "Name_Wav", Nom("s.wav")) : Fixe(n, "Flag_Wav", True) : Appel(n, "Lect_Param")
+        Rep(DialogResult.OK, Sub() Appel(n, "ButtonTrait_Click"))
         ' Film : 2 images 204x153 en noir et blanc, la 2e n'a que ses 4 premiers points blancs
         Dim im = IO.Directory.CreateDirectory(Nom("bmp")).FullName
         For i = 1 To 2
