@@ -26,12 +26,14 @@ Public Class OutilsTests
         Dim m = o.GetType().GetMethod(nom, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
         m.Invoke(o, If(a.Length = 0 And m.GetParameters().Length = 2, New Object() {o, EventArgs.Empty}, a))
     End Sub
-    ' Répond r à toute fenêtre modale ouverte pendant a (sous Mono, les boîtes de message sont des Form)
-    Private Shared Sub Rep(r As DialogResult, a As Action)
+    ' Répond r à toute fenêtre modale ouverte pendant a (sous Mono, les boîtes de message sont des Form) ;
+    ' si n est donné, il est tapé dans la boîte d'ouverture de fichier, qui est validée
+    Private Shared Sub Rep(r As DialogResult, a As Action, Optional n As String = Nothing)
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal Then f.DialogResult = r
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       Dim z = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                       If n Is Nothing Or z Is Nothing Then f.DialogResult = r Else z.Text = n : f.AcceptButton.PerformClick()
                                    Next
                                End Sub
             t.Start()
@@ -141,21 +143,6 @@ Public Class OutilsTests
         Assert.Equal(New Byte() {&HFC, 0, &H50, 3, 0, 0, 0, &HFA, 0, &H70, 0, &H50, 1, 1, 2, 3}, d.Skip(3 * 512).Take(16))
     End Sub
 
-    ' Pendant a, tape n dans la boîte d'ouverture de fichier (sous Mono, un Form) et la valide ;
-    ' toute autre fenêtre modale reçoit OK
-    Private Shared Sub Ouvre(n As String, a As Action)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                                       Dim z = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                       If z Is Nothing Then f.DialogResult = DialogResult.OK Else z.Text = n : f.AcceptButton.PerformClick()
-                                   Next
-                               End Sub
-            t.Start()
-            a()
-        End Using
-    End Sub
-
     <Fact>
     Public Sub Sprite_dessine_et_genere_ASM_Forth()
         Dim f As New H.SpriteEditor
@@ -174,12 +161,12 @@ Public Class OutilsTests
         ' BMP 32x32 en 4 bits aux entrées 5 et 15 de sa palette (ligne du haut en fin de fichier)
         Dim bmp(14 + 511) As Byte : bmp(10) = 14 : bmp(14 + 31 * 16) = &H50 : bmp(15 + 31 * 16) = &HF
         IO.File.WriteAllBytes(Nom("p.bmp"), bmp)
-        Ouvre(Nom("p.bmp"), Sub() Appel(f, "ButtonLoadBMP_Click"))
+        Rep(DialogResult.OK, Sub() Appel(f, "ButtonLoadBMP_Click"), Nom("p.bmp"))
         f.RadioAsm.Checked = True : Appel(f, "ButtonGenere_Click_1")
         Assert.StartsWith(vbTab & "db 193, 0" & vbCrLf & vbTab & "db 0, 0" & vbCrLf, f.Result.Text)
         ' Un fichier trop court pris par « Tous les fichiers » est refusé, le dessin reste
         IO.File.WriteAllBytes(Nom("c.spr"), New Byte(99) {})
-        Ouvre(Nom("c.spr"), Sub() Appel(f, "ButtonLoad_Click"))
+        Rep(DialogResult.OK, Sub() Appel(f, "ButtonLoad_Click"), Nom("c.spr"))
         Assert.Equal(1, CType(Membre(f, "Couleur").GetValue(f), Integer(,))(1, 1))
     End Sub
 
