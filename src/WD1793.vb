@@ -275,8 +275,8 @@ Public Module WD1793
         'Sens = true vers 68, false vers 0;
 
         If Sens = 1 Then
-            R_Track += 1
-            If R_Track < 69 Then
+            If R_Track + 1 < 69 Then
+                R_Track += 1
                 Actual_Step_Direction = True
                 R_Track = R_Track
                 Status = &H0
