@@ -1,6 +1,10 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
+#Region " Code généré par le Concepteur Windows Form "
+
+#End Region
+
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     'Elle peut être modifiée à l'aide du Concepteur Windows Form.  
     'Ne la modifiez pas à l'aide de l'éditeur de code.

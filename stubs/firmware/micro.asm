@@ -452,7 +452,7 @@ EXP4:   ld b,0
         or a
         ret
 
-; Codes par ligne, du bit 0 au bit 7 (voir Clavier2 dans src/MainForm.4.vb).
+; Codes par ligne, du bit 0 au bit 7 (voir Clavier2 dans src/MainForm.Clavier.vb).
 TOUCHES:
         db '*',' ',13,9,8,0,0,0
         db '2','1','0','/','.','-',',','+'

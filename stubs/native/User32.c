@@ -1,7 +1,7 @@
 // Fichier : User32.dll (-lX11 -lpthread -Wl,-z,nodelete)
 /*
  * Remplaçant de la bibliothèque Windows User32.dll pour Mono sous Linux.
- * Le programme n'en appelle que GetAsyncKeyState (MainForm.vb, Clavier2 dans MainForm.4.vb) :
+ * Le programme n'en appelle que GetAsyncKeyState (MainForm.vb, Clavier2 dans MainForm.Clavier.vb) :
  * pour un code de touche virtuelle Windows (VK_...), la valeur est négative (bit 15) tant que
  * la touche est enfoncée, et son bit 0 dit que la touche a été enfoncée depuis l'appel
  * précédent pour ce code (une frappe brève entre deux lectures n'est donc pas perdue ; un

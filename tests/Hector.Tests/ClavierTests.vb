@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports H = Hector
 
-' Le clavier émulé : Clavier2 (MainForm.4.vb) refait à chaque trame les rangées 3800h-3807h
+' Le clavier émulé : Clavier2 (MainForm.Clavier.vb) refait à chaque trame les rangées 3800h-3807h
 ' (actives à 0) depuis les touches du PC (table keyboard.ini livrée) et la saisie automatique
 ' (Lance_Saisie, derrière les menus "Saisie Automatique depuis fichier" et "Coller Texte").
 Public Class ClavierTests

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports H = Hector
 
-' Le debugger et les menus Mémoire (MainForm.6.vb) appelés comme par un clic. Les fenêtres modales
+' Le debugger et les menus Mémoire (MainForm.Debugger.vb) appelés comme par un clic. Les fenêtres modales
 ' qui s'ouvrent (fichiers, Adr_Lancement, Plage_Adr, Modif_Reg, Modif_Mem, messages) sont remplies
 ' puis validées par leur bouton par défaut, comme le ferait l'utilisateur.
 Public Class DebuggerTests
