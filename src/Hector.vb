@@ -176,13 +176,13 @@ Public Module Hector
             Case &H804
                 ActivVideoPage = 1
                 ' Choix 3 keeps its resolution here. It changes only through ports &H49 and &H4B.
-                If MainForm.Choix <> 3 Then Resolution = 0
+                If MainForm.Choix <> MainForm.MX80 Then Resolution = 0
             Case &H808
                 ActivVideoPage = 0
-                If MainForm.Choix <> 3 Then Resolution = 1
+                If MainForm.Choix <> MainForm.MX80 Then Resolution = 1
             Case &H80C
                 ActivVideoPage = 0
-                If MainForm.Choix <> 3 Then Resolution = 0
+                If MainForm.Choix <> MainForm.MX80 Then Resolution = 0
             Case &H1000
                 ' Kept so that a write to &H1800 can recompute colour 2 when the half-tone bit
                 ' changes.
@@ -513,15 +513,15 @@ Public Module Hector
 
             ' Ports 4 to 8 act only when Choix is 4.
             Case 4 'WD1793 SELECTEUR DE COMMANDE
-                If MainForm.Choix = 4 Then WD1793.wd17xx_command_w(outbyte)
+                If MainForm.Choix = MainForm.MD Then WD1793.wd17xx_command_w(outbyte)
             Case 5 'WD1793 REGISTRE TRACK
-                If MainForm.Choix = 4 Then WD1793.wd17xx_track_w(outbyte)
+                If MainForm.Choix = MainForm.MD Then WD1793.wd17xx_track_w(outbyte)
             Case 6 'WD1793 REGISTRE SECTOR
-                If MainForm.Choix = 4 Then WD1793.wd17xx_sector_w(outbyte)
+                If MainForm.Choix = MainForm.MD Then WD1793.wd17xx_sector_w(outbyte)
             Case 7 'WD1793 REGISTRE D'INFO
-                If MainForm.Choix = 4 Then WD1793.wd17xx_data_w(outbyte)
+                If MainForm.Choix = MainForm.MD Then WD1793.wd17xx_data_w(outbyte)
             Case 8 'selecteur 2 face, 2 rom
-                If MainForm.Choix = 4 Then
+                If MainForm.Choix = MainForm.MD Then
                     ' Bit 5 set selects ROM page 0 and clear selects page 1. Bit 4 selects the
                     ' disk side.
                     If (outbyte And &H20) = &H20 Then
@@ -541,14 +541,14 @@ Public Module Hector
                 ActivRomPage = 1
                 Resolution = 1
             Case 66 '&H42 'Selecteur Page ROM 2 pour Telemoniteur 7 
-                If MainForm.Choix = 3 Then ActivRomPage = 2
+                If MainForm.Choix = MainForm.MX80 Then ActivRomPage = 2
 
             Case 68 '&H44 'Selecteur Page ROM 2
-                If MainForm.Choix = 2 Or MainForm.Choix = 5 Then ActivRomPage = 2
+                If MainForm.Choix = MainForm.MX40 Or MainForm.Choix = MainForm.ARD Then ActivRomPage = 2
             Case 73 '&H49 'Set Mode vidéo
-                If MainForm.Choix = 3 Then Resolution = 2
+                If MainForm.Choix = MainForm.MX80 Then Resolution = 2
             Case 75 '&H4B 'Set Mode vidéo
-                If MainForm.Choix = 3 Then Resolution = 2
+                If MainForm.Choix = MainForm.MX80 Then Resolution = 2
             Case &HE0 'effacement du buffer imp
                 MEA8000.mea8000_w(outbyte, 0)
                 ' effacement du buffer son
@@ -562,7 +562,7 @@ Public Module Hector
 
                 ' Choix 5 sends disk data through the Arduino interface. The other models use
                 ' Disc2.
-                If MainForm.Choix <> 5 Then
+                If MainForm.Choix <> MainForm.ARD Then
                     Disc2.Disc2_data_read = PortA_8255
                 Else
                     Arduino.Disc2_data_read = PortA_8255
@@ -574,7 +574,7 @@ Public Module Hector
 
                 'Flag buffer Disquette en écriture
                 If (outbyte And &H2) = 0 Then
-                    If MainForm.Choix <> 5 Then
+                    If MainForm.Choix <> MainForm.ARD Then
                         Disc2.Disc2_data_w_ready = False
                     Else
                         Arduino.Disc2_data_w_ready = False
@@ -584,7 +584,7 @@ Public Module Hector
                 'Flag buffer disquette lecture
                 If (outbyte And &H4) Then
                 Else
-                    If MainForm.Choix <> 5 Then
+                    If MainForm.Choix <> MainForm.ARD Then
                         Disc2.Disc2_data_r_ready = True
                     Else
                         Arduino.Disc2_data_r_ready = True
@@ -618,19 +618,19 @@ Public Module Hector
         Select Case port
             Case 4 '08 'WD1793 POLL STATUS
 
-                If MainForm.Choix = 4 Then regB = WD1793.wd17xx_status_r(0)
+                If MainForm.Choix = MainForm.MD Then regB = WD1793.wd17xx_status_r(0)
 
             Case 5 '&H9 'WD1793 POLL TRACK
 
-                If MainForm.Choix = 4 Then regB = WD1793.wd17xx_track_r(0)
+                If MainForm.Choix = MainForm.MD Then regB = WD1793.wd17xx_track_r(0)
 
             Case 6 '&HA 'WD1793 POLL SECTOR
 
-                If MainForm.Choix = 4 Then regB = WD1793.wd17xx_sector_r(0)
+                If MainForm.Choix = MainForm.MD Then regB = WD1793.wd17xx_sector_r(0)
 
             Case 7 '&HB 'WD1793 POLL DATA
 
-                If MainForm.Choix = 4 Then regB = WD1793.wd17xx_data_r(0)
+                If MainForm.Choix = MainForm.MD Then regB = WD1793.wd17xx_data_r(0)
 
             Case &HE0 'Etat du buffer Imprimante lenght=0 Pret
                 regB = MEA8000.mea8000_r(0)
@@ -641,8 +641,8 @@ Public Module Hector
                 regB = PortA_8255
 
             Case &HF1 'port B PIO 8255
-                If MainForm.Choix <> 4 Then
-                    If MainForm.Choix <> 5 Then
+                If MainForm.Choix <> MainForm.MD Then
+                    If MainForm.Choix <> MainForm.ARD Then
                         ' Reading port B takes the pending disk byte and clears write-ready. Choix
                         ' 4 leaves it at 0.
                         PortB_8255 = Disc2.Disc2_data_write
@@ -660,8 +660,8 @@ Public Module Hector
                 ' the last write. With Choix 4 the upper bits are always 0.
                 regB = PortCl_8255 And &HF
 
-                If MainForm.Choix <> 4 Then
-                    If MainForm.Choix <> 5 Then
+                If MainForm.Choix <> MainForm.MD Then
+                    If MainForm.Choix <> MainForm.ARD Then
                         If Disc2.Disc2_data_w_ready Then
                             regB = regB + 16
                         End If
