@@ -1,5 +1,5 @@
 Public Class Adr_Table_Var
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(sender As Object, e As EventArgs) Handles ButtonOK.Click
         Me.Close()
     End Sub
 
@@ -9,13 +9,13 @@ Public Class Adr_Table_Var
         RadioButtonOctet.Checked = True
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ButtonCancel.Click
+    Private Sub ButtonCancel_Click(sender As Object, e As EventArgs) Handles ButtonCancel.Click
         ' Closing sets no dialog result, so this text is the only sign of Cancel.
         Adr_Symb.Text = "0000"
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles ButtonSave.Click
+    Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
         ' Fixed text requesting a table save, not an address.
         Adr_Symb.Text = "Sauve_Load_tableVariabletoto"
         Me.Close()

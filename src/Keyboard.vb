@@ -17,7 +17,7 @@ Public Class Keyboard
     ''' KeyPreview is set on the form, so key presses reach this handler even while a button has
     ''' focus.
     ''' </summary>
-    Private Sub Form1_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub Keyboard_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Clavier(e)
     End Sub
     Private Sub Clavier(e As KeyEventArgs)
