@@ -240,7 +240,7 @@ Public Class Keyboard
             PictureKeybd.Invalidate()
             Dim c As Integer
             Dim Mode As String
-            c = CInt(MainForm.Key(ToucheX, ToucheY).Code_PC)
+            c = MainForm.Key(ToucheX, ToucheY).Code_PC
             Mode = System.Enum.GetName(GetType(Keys), CType(c, Keys))
             CodePC.Text = c
             Code_PC.Text = Mode
@@ -344,7 +344,7 @@ Public Class Keyboard
     Private Sub Affiche_PC()
         Dim c As Integer
         Dim Mode As String
-        c = CInt(MainForm.Key(ToucheX, ToucheY).Code_PC)
+        c = MainForm.Key(ToucheX, ToucheY).Code_PC
         Mode = System.Enum.GetName(GetType(Keys), CType(c, Keys))
         CodePC.Text = c
         Code_PC.Text = Mode
