@@ -239,11 +239,11 @@ Public Class Keyboard
             Trouve = True
             PictureKeybd.Invalidate()
             Dim c As Integer
-            Dim Mode As String
+            Dim Nom As String
             c = MainForm.Key(ToucheX, ToucheY).Code_PC
-            Mode = System.Enum.GetName(GetType(Keys), CType(c, Keys))
+            Nom = System.Enum.GetName(GetType(Keys), CType(c, Keys))
             CodePC.Text = c
-            Code_PC.Text = Mode
+            Code_PC.Text = Nom
             Affiche_PC()
         End If
     End Sub
@@ -322,11 +322,11 @@ Public Class Keyboard
             TimerDisplay.Enabled = True
             Affiche_PC()
             Dim c As Integer
-            Dim Mode As String
+            Dim Nom As String
             c = CInt(Val(CodePC.Text))
-            Mode = System.Enum.GetName(GetType(Keys), CType(c, Keys))
+            Nom = System.Enum.GetName(GetType(Keys), CType(c, Keys))
             CodePC.Text = c
-            Code_PC.Text = Mode
+            Code_PC.Text = Nom
         Else
             Exit Sub 'Ne rien faire
         End If
@@ -343,11 +343,11 @@ Public Class Keyboard
     ''' </summary>
     Private Sub Affiche_PC()
         Dim c As Integer
-        Dim Mode As String
+        Dim Nom As String
         c = MainForm.Key(ToucheX, ToucheY).Code_PC
-        Mode = System.Enum.GetName(GetType(Keys), CType(c, Keys))
+        Nom = System.Enum.GetName(GetType(Keys), CType(c, Keys))
         CodePC.Text = c
-        Code_PC.Text = Mode
+        Code_PC.Text = Nom
         Info_Touche.Text = MainForm.Key(ToucheX, ToucheY).Touche_Hector
         BJoyG.BackColor = Color.Gainsboro
         BJoyD.BackColor = Color.Gainsboro
