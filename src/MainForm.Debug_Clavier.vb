@@ -7,7 +7,7 @@ Partial Public Class MainForm
 
     'Processeur Z80
 
-    Private ce As Long
+    Private Old_tstate_for_debug As Long
 
     Public Sub Affichage_Debug(ByVal Update_Register As Boolean)
         Dim text As String
@@ -17,12 +17,12 @@ Partial Public Class MainForm
         Dim Index_Char_1 As Integer
         Dim Index_Char_2 As Integer
         Dim text2 As String
-        Dim tmp As String, tmp1 As String, tmp2 As String
+        Dim Instruction As String, Octets As String, Ligne As String
         Dim cpu As Z80
         Dim local_intruction As Long
-        Dim ComposantClavier As Integer
+        Dim Nb_Instructions As Integer
         Dim ProcAcutel As Boolean
-        Dim ProviderFR As New System.Globalization.CultureInfo("de-DE")
+        Dim ProviderDE As New System.Globalization.CultureInfo("de-DE")
 
         Index_Char_1 = 0
         Index_Char_2 = 0
@@ -74,19 +74,19 @@ Partial Public Class MainForm
 
             If ProcAcutel Then 
                 ' The de-DE culture groups thousands with a period, e.g. 69888 is shown as 69.888.
-                LabelTStatesMax.Text = TstatesPerInterrupt.ToString("N0", ProviderFR)
-                LabelTSTATE.Text = local_tstates.ToString("N0", ProviderFR) & " /"
-                ' ce is the count seen at the previous register refresh, so this shows the
-                ' T-states elapsed since then.
-                local_intruction = local_tstates - ce
-                ce = local_tstates
-                LabelTState_Intruc.Text = local_intruction.ToString("N0", ProviderFR)
+                LabelTStatesMax.Text = TstatesPerInterrupt.ToString("N0", ProviderDE)
+                LabelTSTATE.Text = local_tstates.ToString("N0", ProviderDE) & " /"
+                ' Old_tstate_for_debug is the count seen at the previous register refresh, so
+                ' this shows the T-states elapsed since then.
+                local_intruction = local_tstates - Old_tstate_for_debug
+                Old_tstate_for_debug = local_tstates
+                LabelTState_Intruc.Text = local_intruction.ToString("N0", ProviderDE)
             Else                
                 LabelTStatesMax.Text = TstatesPerInterruptDisc
-                LabelTSTATE.Text = local_tstatesDisc.ToString("N0", ProviderFR) & " /"
-                local_intruction = local_tstatesDisc - ce
-                ce = local_tstatesDisc
-                LabelTState_Intruc.Text = local_intruction.ToString("N0", ProviderFR)                
+                LabelTSTATE.Text = local_tstatesDisc.ToString("N0", ProviderDE) & " /"
+                local_intruction = local_tstatesDisc - Old_tstate_for_debug
+                Old_tstate_for_debug = local_tstatesDisc
+                LabelTState_Intruc.Text = local_intruction.ToString("N0", ProviderDE)                
             End If
         End If
 
@@ -99,9 +99,9 @@ Partial Public Class MainForm
         Desass.Text = ""
 
         If ModeTrace Then
-            ComposantClavier = 31
+            Nb_Instructions = 31
         Else
-            ComposantClavier = 128
+            Nb_Instructions = 128
         End If
        
         ' Z80 instructions vary in length, so decoding starts 12 bytes before PC, then 11, and so
@@ -120,7 +120,7 @@ Partial Public Class MainForm
             char2 = " "
             Index_Char_2 = -1
             Index_Char_1 = -1
-            For i = 1 To ComposantClavier
+            For i = 1 To Nb_Instructions
                 'Pour etre sur d'avoir un symbole par adresse
                 Byte1 = cpu.regPC
 
@@ -135,23 +135,23 @@ Partial Public Class MainForm
                     text = text & vbCrLf
                 End If
 
-                tmp = cpu.desa_Z80()
+                Instruction = cpu.desa_Z80()
 
                 'Affichage des octets
-                tmp1 = ""
+                Octets = ""
                 ' The bytes shown run from Byte1 up to regPC-1, so the instruction length is how
                 ' far desa_Z80 moved regPC. At most four bytes are shown, and empty slots get two
                 ' spaces to keep the columns aligned.
                 For j = Byte1 To Byte1 + 3
                     If j <= cpu.regPC - 1 Then
-                        tmp1 = tmp1 & Caractere_hex(cpu.peekb(j))
+                        Octets = Octets & Caractere_hex(cpu.peekb(j))
                     Else
-                        tmp1 = tmp1 & "  "
+                        Octets = Octets & "  "
                     End If
 
                 Next j
 
-                tmp2 = Caractere_hex4(Byte1) & " " & tmp1 & char1 & tmp & char2 & vbCrLf
+                Ligne = Caractere_hex4(Byte1) & " " & Octets & char1 & Instruction & char2 & vbCrLf
 
                 'Activation du curseur
                 If Byte1 = adr Then
@@ -159,18 +159,18 @@ Partial Public Class MainForm
                     ' lines stay unmarked.
                     char1 = ChrW(62)
                     char2 = ChrW(60)
-                    tmp2 = Caractere_hex4(Byte1) & " " & tmp1 & char1 & tmp & char2 & vbCrLf
+                    Ligne = Caractere_hex4(Byte1) & " " & Octets & char1 & Instruction & char2 & vbCrLf
                     k = 44
                     If i <> 1 Then
                         Index_Char_1 = text.Length - i
                     Else
                         Index_Char_1 = 0
                     End If
-                    Index_Char_2 = tmp2.Length - 1
+                    Index_Char_2 = Ligne.Length - 1
                     char1 = ChrW(32)
                     char2 = ChrW(32)
                 End If
-                text = text & tmp2
+                text = text & Ligne
 
                 ' Stops at the top of the address space instead of letting the listing wrap to
                 ' address 0.
