@@ -59,7 +59,7 @@ Partial Public Class MainForm
             CheckH.Checked = cpu.fH <> 0
             CheckS.Checked = cpu.fS <> 0
 
-            If Choix = 3 Or Choix = 2 Or Choix = 4 Then
+            If Choix = MX80 Or Choix = MX40 Or Choix = MD Then
                 LabelROM.Text = ActivRomPage.ToString
             End If
 
@@ -194,7 +194,7 @@ Partial Public Class MainForm
         cpu.regPC = adr
 
         ' Choix 5 reads the disk handshake from Arduino, every other value from Disc2.
-        If Choix <> 5 Then
+        If Choix <> ARD Then
             Label_R_Ready.Text = Disc2.Disc2_data_r_ready.ToString
             Label_W_ready.Text = Disc2.Disc2_data_w_ready.ToString
             Label_Data_Read.Text = Caractere_hex(Disc2.Disc2_data_read)

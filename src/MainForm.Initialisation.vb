@@ -226,7 +226,7 @@ Partial Public Class MainForm
         ' Choix selects the model: 0 HRP, 1 HRX, 2 MX40, 3 MX80, 4 MD, 5 Arduino. Any other value
         ' gets the MX80 pages.
         Select Case Choix
-            Case 0
+            Case HRP
                 File_ROM0 = "hector2hrp.rom"
                 File_ROM1 = File_ROM0
                 File_ROM2 = File_ROM0
@@ -234,25 +234,25 @@ Partial Public Class MainForm
                 LabelROM.Visible = False
                 Label15.Visible = False
                 Label19.Visible = False
-            Case 1
+            Case HRX
                 File_ROM0 = "hector2hrx.rom"
                 File_ROM1 = File_ROM0
                 File_ROM2 = File_ROM0
                 LabelRAM.Visible = False
                 Label19.Visible = False
-            Case 2
+            Case MX40
                 File_ROM0 = "mx40c_page0.rom"
                 File_ROM1 = "mx40c_page1.rom"
                 File_ROM2 = "mx40c_page2.rom"
-            Case 3
+            Case MX80
                 File_ROM0 = "mx80c_page0.rom"
                 File_ROM1 = "mx80c_page1.rom"
                 File_ROM2 = "mx80c_page2.rom"
-            Case 4
+            Case MD
                 File_ROM0 = "rommd1.bin"
                 File_ROM1 = "rommd2.bin"
                 File_ROM2 = File_ROM0
-            Case 5
+            Case ARD
                 File_ROM0 = "mx40c_page0.rom"
                 File_ROM1 = "mx40c_page1.rom"
                 File_ROM2 = "mx40c_page2.rom"
@@ -264,7 +264,7 @@ Partial Public Class MainForm
 
         ' Every model but 5 loads the disc microcode, using the debug variant when that menu item
         ' is checked. Model 5 loads micro.bin into Arduino.MemROM instead.
-        If Choix <> 5 Then
+        If Choix <> ARD Then
             If ROMDeDebugDisc2ToolStripMenuItem.Checked Then
                 File_Microcode = "D8DBK.BIN"
             Else
@@ -335,7 +335,7 @@ Partial Public Class MainForm
         ReDim bytes(File_size)
         bytes = My.Computer.FileSystem.ReadAllBytes(File_Microcode)
         For i = 0 To File_size - 1
-            If Choix <> 5 Then
+            If Choix <> ARD Then
                 Disc2.MemROM(i) = bytes(i)
             Else
                 Arduino.MemROM(i) = bytes(i)
@@ -346,7 +346,7 @@ Partial Public Class MainForm
         Taille_Microcode = File_size
 
         Select Case Choix
-            Case 0  ' HRP
+            Case HRP
                 ToolStripMenuD7_A.Enabled = False
                 ToolStripMenuD7_B.Enabled = False
                 SauvegardeDisquetteAToolStripMenuItem.Enabled = False
@@ -354,7 +354,7 @@ Partial Public Class MainForm
                 ToolStripMenuItem7.Enabled = False
                 ToolStripStatus_A.Text = ""
                 ToolStripStatus_B.Text = ""
-            Case 1, 2, 3  'HRX, MX40, MX80
+            Case HRX, MX40, MX80
                 Dim File_Disc_A As String
                 Dim File_Disc_B As String
                 ToolStripMenuD7_A.Enabled = True
@@ -381,7 +381,7 @@ Partial Public Class MainForm
                     File_Disc_B = "SYSTEMMX.IMG"
                 End If
                 Ouvre_Disquette(File_Disc_B, 1, uPD765.DiskB_type)
-            Case 4 'MD
+            Case MD
                 Dim File_Disc_A As String
                 ToolStripMenuD7_A.Enabled = True
                 ToolStripMenuD7_B.Enabled = False
@@ -398,7 +398,7 @@ Partial Public Class MainForm
                 End If
                 Ouvre_Disquette(File_Disc_A, 2, uPD765.DiskA_type)
                 ToolStripStatus_B.Text = ""
-            Case 5  ' Arduino
+            Case ARD  ' Arduino
                 ToolStripMenuD7_A.Enabled = False
                 ToolStripMenuD7_B.Enabled = False
                 SauvegardeDisquetteAToolStripMenuItem.Enabled = False
@@ -567,42 +567,42 @@ Partial Public Class MainForm
         Init_Machine()
 
         ' A Choix outside 0 to 5 leaves every model button as it was.
-        If Choix = 4 Then
+        If Choix = MD Then
             RadioButtonMD.Checked = True
             RadioButtonMX80.Checked = False
             RadioButtonMX40.Checked = False
             RadioButtonHRX.Checked = False
             RadioButtonHRP.Checked = False
             RadioButtonArd.Checked = False
-        ElseIf Choix = 3 Then
+        ElseIf Choix = MX80 Then
             RadioButtonMD.Checked = False
             RadioButtonMX80.Checked = True
             RadioButtonMX40.Checked = False
             RadioButtonHRX.Checked = False
             RadioButtonHRP.Checked = False
             RadioButtonArd.Checked = False
-        ElseIf Choix = 2 Then
+        ElseIf Choix = MX40 Then
             RadioButtonMD.Checked = False
             RadioButtonMX80.Checked = False
             RadioButtonMX40.Checked = True
             RadioButtonHRX.Checked = False
             RadioButtonHRP.Checked = False
             RadioButtonArd.Checked = False
-        ElseIf Choix = 1 Then
+        ElseIf Choix = HRX Then
             RadioButtonMD.Checked = False
             RadioButtonMX80.Checked = False
             RadioButtonMX40.Checked = False
             RadioButtonHRX.Checked = True
             RadioButtonHRP.Checked = False
             RadioButtonArd.Checked = False
-        ElseIf Choix = 0 Then
+        ElseIf Choix = HRP Then
             RadioButtonMD.Checked = False
             RadioButtonMX80.Checked = False
             RadioButtonMX40.Checked = False
             RadioButtonHRX.Checked = False
             RadioButtonHRP.Checked = True
             RadioButtonArd.Checked = False
-        ElseIf Choix = 5 Then
+        ElseIf Choix = ARD Then
             RadioButtonMD.Checked = False
             RadioButtonMX80.Checked = False
             RadioButtonMX40.Checked = False
