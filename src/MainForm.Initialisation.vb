@@ -173,7 +173,7 @@ Partial Public Class MainForm
     End Function
 
     Public Function Conv_Strg_To_Int(ByVal Conv As String) As Integer
-        Dim A, B, C, C1, C2, C3, C4 As Integer
+        Dim B, C, C1, C2, C3, C4 As Integer
         ' Padding with four zeros lets short inputs work, and only the last four characters are
         ' read. For example, "1A" gives 26 and "12345" gives &H2345. Characters that are not hex
         ' digits count as 0.
@@ -183,8 +183,7 @@ Partial Public Class MainForm
         C2 = ASCII_to_HEX(Mid(Conv, B - 2, 1))
         C3 = ASCII_to_HEX(Mid(Conv, B - 1, 1))
         C4 = ASCII_to_HEX(Mid(Conv, B, 1))
-        A = 0 + C1 * 4096 + C2 * 256 + C3 * 16 + C4 * 1
-        Conv_Strg_To_Int = A
+        Conv_Strg_To_Int = 0 + C1 * 4096 + C2 * 256 + C3 * 16 + C4 * 1
     End Function
 
     ''' <summary>
