@@ -79,7 +79,7 @@ Partial Class MainForm
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuSaisie = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuCollerTexte = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SaisieTexteRapideToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaisieTexteLenteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DebugToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StartDebugToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
@@ -601,7 +601,7 @@ Partial Class MainForm
         '
         'ToolStripMenuItem5
         '
-        Me.ToolStripMenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuSauveDump, Me.RestitutionDumpMémoireToolStripMenuItem, Me.ToolStripSeparator9, Me.CompilationZ80ToolStripMenuItem, Me.HelpPASMOToolStripMenuItem, Me.ToolStripSeparator4, Me.SauvegardeZoneMémoireToolStripMenuItem, Me.ChargementBinaireToolStripMenuItem, Me.ToolStripSeparator7, Me.ToolStripMenuSaisie, Me.ToolStripMenuCollerTexte, Me.SaisieTexteRapideToolStripMenuItem})
+        Me.ToolStripMenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuSauveDump, Me.RestitutionDumpMémoireToolStripMenuItem, Me.ToolStripSeparator9, Me.CompilationZ80ToolStripMenuItem, Me.HelpPASMOToolStripMenuItem, Me.ToolStripSeparator4, Me.SauvegardeZoneMémoireToolStripMenuItem, Me.ChargementBinaireToolStripMenuItem, Me.ToolStripSeparator7, Me.ToolStripMenuSaisie, Me.ToolStripMenuCollerTexte, Me.SaisieTexteLenteToolStripMenuItem})
         Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
         Me.ToolStripMenuItem5.Size = New System.Drawing.Size(83, 24)
         Me.ToolStripMenuItem5.Text = "Mémoire"
@@ -669,11 +669,11 @@ Partial Class MainForm
         Me.ToolStripMenuCollerTexte.Size = New System.Drawing.Size(314, 26)
         Me.ToolStripMenuCollerTexte.Text = "Coller Texte automatique"
         '
-        'SaisieTexteRapideToolStripMenuItem
+        'SaisieTexteLenteToolStripMenuItem
         '
-        Me.SaisieTexteRapideToolStripMenuItem.Name = "SaisieTexteRapideToolStripMenuItem"
-        Me.SaisieTexteRapideToolStripMenuItem.Size = New System.Drawing.Size(314, 26)
-        Me.SaisieTexteRapideToolStripMenuItem.Text = "Saisie texte lente"
+        Me.SaisieTexteLenteToolStripMenuItem.Name = "SaisieTexteLenteToolStripMenuItem"
+        Me.SaisieTexteLenteToolStripMenuItem.Size = New System.Drawing.Size(314, 26)
+        Me.SaisieTexteLenteToolStripMenuItem.Text = "Saisie texte lente"
         '
         'DebugToolStripMenuItem
         '

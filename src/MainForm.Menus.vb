@@ -633,13 +633,13 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub SaisieTexteRapideToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaisieTexteRapideToolStripMenuItem.Click
+    Private Sub SaisieTexteRapideToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaisieTexteLenteToolStripMenuItem.Click
         ' Speed_Text is 4 while fast text entry is checked, and 2 otherwise.
-        If SaisieTexteRapideToolStripMenuItem.Checked Then
-            SaisieTexteRapideToolStripMenuItem.Checked = False
+        If SaisieTexteLenteToolStripMenuItem.Checked Then
+            SaisieTexteLenteToolStripMenuItem.Checked = False
             Speed_Text = 2
         Else
-            SaisieTexteRapideToolStripMenuItem.Checked = True
+            SaisieTexteLenteToolStripMenuItem.Checked = True
             Speed_Text = 4
         End If
 

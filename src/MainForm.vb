@@ -242,7 +242,7 @@ Partial Public Class MainForm
     Friend WithEvents LabelTSTATE As Label
     Friend WithEvents Label41 As Label
     Friend WithEvents LabelTState_Intruc As Label
-    Friend WithEvents SaisieTexteRapideToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SaisieTexteLenteToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ButtonSetAnimation As Button
 
     ''' <summary>
