@@ -1008,7 +1008,7 @@ Partial Public Class MainForm
         FormInfo.Show()
     End Sub
 
-    Private Sub ConvertisseurAudioVidéoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ConvertisseurAudioVidéoMenu.Click
+    Private Sub ConvertisseurAudioVidéoMenu_Click(sender As Object, e As EventArgs) Handles ConvertisseurAudioVidéoMenu.Click
         Dim FormConverti As New Convertisseur
         __Son(False)
         FormConverti.ShowDialog()

@@ -236,7 +236,7 @@ Partial Public Class MainForm
         ToolStripMenuItem_10.Checked = True
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_5.Click
+    Private Sub ToolStripMenuItem_5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_5.Click
         SpeedBR = 2250
         SpeedHR = 5000
         Uncheck_Speed()
