@@ -963,23 +963,23 @@ Partial Public Class MainForm
 
     Private Sub RadioButtonHRX_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonHRX.CheckedChanged
         ' Disk interface choice codes: HRP=0, HRX=1, MX40=2, MX80=3, MD=4, Ard=5.
-        If RadioButtonHRX.Checked Then Choix = 1
+        If RadioButtonHRX.Checked Then Choix = HRX
     End Sub
 
     Private Sub RadioButtonHRP_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonHRP.CheckedChanged
-        If RadioButtonHRP.Checked Then Choix = 0
+        If RadioButtonHRP.Checked Then Choix = HRP
     End Sub
 
     Private Sub RadioButtonMX40_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonMX40.CheckedChanged
-        If RadioButtonMX40.Checked Then Choix = 2
+        If RadioButtonMX40.Checked Then Choix = MX40
     End Sub
 
     Private Sub RadioButtonMX80_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonMX80.CheckedChanged
-        If RadioButtonMX80.Checked Then Choix = 3
+        If RadioButtonMX80.Checked Then Choix = MX80
     End Sub
 
     Private Sub RadioButtonMD_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonMD.CheckedChanged
-        Choix = 4
+        Choix = MD
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
@@ -1000,7 +1000,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub RadioButtonArd_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonArd.CheckedChanged
-        If RadioButtonArd.Checked Then Choix = 5
+        If RadioButtonArd.Checked Then Choix = ARD
     End Sub
 
     Private Sub InfoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InfoToolStripMenuItem.Click
