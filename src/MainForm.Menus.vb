@@ -300,7 +300,7 @@ Partial Public Class MainForm
         ' Prints the 16 registers, each padded to 10 characters, with a line break after R(7) so
         ' they form two rows of eight.
         For Indice = 0 To 15
-            buffer2 = "R(" & Caractere_Dec(Indice) & ")=" & Caractere_hex(AYPSG.Regs(Indice)).ToString
+            buffer2 = "R(" & Caractere_Dec(Indice) & ")=" & Caractere_hex(AYPSG.Regs(Indice))
             blank = 10 - buffer2.Length
             buffer = buffer & buffer2 & Space(blank)
             If Indice = 7 Then
@@ -716,16 +716,16 @@ Partial Public Class MainForm
                 ' loader below reads in this same order, so both sides must change together.
                 Using fs As New FileStream(monDialog.FileName, FileMode.Create)
                     Using bw As New BinaryWriter(fs)
-                        bw.Write(CType(Nb_Variable_Dump, Int32))
+                        bw.Write(Nb_Variable_Dump)
                         For index = 0 To Nb_Variable_Dump - 1
-                            bw.Write(CType(Table_Name_Var(index), String))
+                            bw.Write(Table_Name_Var(index))
                         Next
                         For index = 0 To Nb_Variable_Dump - 1
-                            bw.Write(CType(Table_Video_Var(index), Boolean))
+                            bw.Write(Table_Video_Var(index))
                         Next
 
                         For index = 0 To Nb_Variable_Dump - 1
-                            bw.Write(CType(Table_Mot_Var(index), Int32))
+                            bw.Write(Table_Mot_Var(index))
                         Next
                         ' Leaving from inside Using still disposes the writer and the stream, so
                         ' the file is flushed and closed.
@@ -743,20 +743,20 @@ Partial Public Class MainForm
                     Using bw As New BinaryReader(fs)
                         ' The count from the file replaces Nb_Variable_Dump before any entry is
                         ' read.
-                        Nb_Variable_Dump = CType(bw.ReadInt32, Int32)
+                        Nb_Variable_Dump = bw.ReadInt32
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Name_Var(index) = CType(bw.ReadString, String)
+                            Table_Name_Var(index) = bw.ReadString
                             ' Addresses are not stored in the file. Each one is resolved again
                             ' from its saved name, so a symbol name is looked up against the
                             ' symbols known at load time.
                             Table_Adr_Var(index) = Cherche_Symbole(Table_Name_Var(index))
                         Next
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Video_Var(index) = CType(bw.ReadBoolean, Boolean)
+                            Table_Video_Var(index) = bw.ReadBoolean
                         Next
 
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Mot_Var(index) = CType(bw.ReadInt32, Int32)
+                            Table_Mot_Var(index) = bw.ReadInt32
                         Next
 
                     End Using
