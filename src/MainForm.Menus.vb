@@ -674,7 +674,6 @@ Partial Public Class MainForm
     End Function
 
     Private Function Cherche_Symbole(ByVal Source As String) As Integer
-        Dim Expression0000 As String = Source
         Dim buffer As String = UCase("0000" & Source)
         Dim dta As Integer = Conv_Strg_To_Int(buffer)
 
@@ -682,15 +681,15 @@ Partial Public Class MainForm
 
         ' Only text that IsHexString rejects is looked up as a symbol. Plain hex, with or without
         ' 0x, keeps the value parsed from the zero-padded string.
-        If IsHexString(Source) = False And System.Text.RegularExpressions.Regex.IsMatch(Expression0000, myRegex) = False Then
-            dta = AdresSymbol(Expression0000)
+        If IsHexString(Source) = False And System.Text.RegularExpressions.Regex.IsMatch(Source, myRegex) = False Then
+            dta = AdresSymbol(Source)
         End If
         Return dta
     End Function
 
     Private Sub ButtonSetAnimation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSetAnimation.Click
 
-        Dim nitem As Integer
+        Dim Adr_Var As Integer
 
         Dim Entree As New Adr_Table_Var
         ComboTrace.Text = "Table d'animation"
@@ -740,23 +739,23 @@ Partial Public Class MainForm
             monDialog.ShowDialog()
             If Len(monDialog.FileName) Then
                 Using fs As New FileStream(monDialog.FileName, FileMode.Open)
-                    Using bw As New BinaryReader(fs)
+                    Using br As New BinaryReader(fs)
                         ' The count from the file replaces Nb_Variable_Dump before any entry is
                         ' read.
-                        Nb_Variable_Dump = bw.ReadInt32
+                        Nb_Variable_Dump = br.ReadInt32
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Name_Var(index) = bw.ReadString
+                            Table_Name_Var(index) = br.ReadString
                             ' Addresses are not stored in the file. Each one is resolved again
                             ' from its saved name, so a symbol name is looked up against the
                             ' symbols known at load time.
                             Table_Adr_Var(index) = Cherche_Symbole(Table_Name_Var(index))
                         Next
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Video_Var(index) = bw.ReadBoolean
+                            Table_Video_Var(index) = br.ReadBoolean
                         Next
 
                         For index = 0 To Nb_Variable_Dump - 1
-                            Table_Mot_Var(index) = bw.ReadInt32
+                            Table_Mot_Var(index) = br.ReadInt32
                         Next
 
                     End Using
@@ -771,11 +770,11 @@ Partial Public Class MainForm
                 MsgBox("Trop de data !!!" & vbCrLf & "Désolé", MsgBoxStyle.OkOnly, " Oups !")
             Else
 
-                nitem = Cherche_Symbole(Texte)
+                Adr_Var = Cherche_Symbole(Texte)
                 ' A result of 0 counts as not found, so nothing is ever added at address 0000.
-                If nitem Then
+                If Adr_Var Then
                     Table_Name_Var(Nb_Variable_Dump) = Texte
-                    Table_Adr_Var(Nb_Variable_Dump) = nitem
+                    Table_Adr_Var(Nb_Variable_Dump) = Adr_Var
                     Table_Video_Var(Nb_Variable_Dump) = Entree.RadioButtonVideo.Checked
                     Dim Val As Integer = 0
 
