@@ -983,13 +983,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
-        Dim ble As New FolderBrowserDialog
+        Dim fbd As New FolderBrowserDialog
 
         ' Sound is stopped while the modal dialog is open and restarted after it closes.
         __Son(False)
 
-        If ble.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Arduino.Directory = ble.SelectedPath
+        If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Arduino.Directory = fbd.SelectedPath
 
         End If
         ' The status line is updated even on Cancel and then shows the directory already set.

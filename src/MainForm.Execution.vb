@@ -43,7 +43,7 @@ Partial Public Class MainForm
         Dim Buffer_SN As Int16
         Dim Somme As Integer
 
-        Dim ColorNr As Integer
+        Dim Index_Rotation As Integer
 
         ' Samples per 50 Hz frame; 44100 Hz gives 882.
         Nb_Echant_Frame = SampleRate \ 50
@@ -359,13 +359,13 @@ Partial Public Class MainForm
                     Label10.Select()
 
                     If Magneto.MotorON Then
-                        Select Case ColorNr
+                        Select Case Index_Rotation
                             Case 0 : Affichage_Frame = "|"c
                             Case 1 : Affichage_Frame = "/"c
                             Case 2 : Affichage_Frame = "-"c
-                            Case Else : Affichage_Frame = "\"c : ColorNr = -1
+                            Case Else : Affichage_Frame = "\"c : Index_Rotation = -1
                         End Select
-                        ColorNr += 1
+                        Index_Rotation += 1
                     Else
                         Affichage_Frame = "*"c
                     End If
@@ -387,13 +387,13 @@ Partial Public Class MainForm
                     '------------ SOUND ------------
                     If InterruptIndex < Echant_Total Then
 
-                        Dim Lock_Buff_Array As Int16
+                        Dim Dernier_Echant As Int16
 
                         'Ajustement du Buffer si nombre d'echantillon sup ou inferieur
                         If InterruptIndex > 1 Then
-                            Lock_Buff_Array = Buffer_SN_Array(InterruptIndex - 1)
+                            Dernier_Echant = Buffer_SN_Array(InterruptIndex - 1)
                         Else
-                            Lock_Buff_Array = Buffer_SN_Array(Echant_Total - 1)
+                            Dernier_Echant = Buffer_SN_Array(Echant_Total - 1)
                         End If
 
                         ' Fewer samples than Echant_Total arrived over these frames, so the
@@ -401,7 +401,7 @@ Partial Public Class MainForm
                         ' Surplus samples are dropped by the mixer's InterruptIndex check, so
                         ' every write has the same length.
                         While InterruptIndex < Echant_Total
-                            Buffer_SN_Array(InterruptIndex) = Lock_Buff_Array
+                            Buffer_SN_Array(InterruptIndex) = Dernier_Echant
                             InterruptIndex += 1
                             ERROR_BUFF_NR += 1
                         End While
