@@ -259,7 +259,7 @@ Public Module WD1793
             Put_Bit(Status, TRACK_00, (R_Track = 0))
             Put_Bit(Status, DRQ, True)
         Else
-            Actual_Commande = &H0
+            Actual_Commande = _ERROR
             Status = &H0
             Put_Bit(Status, SEEK_ERROR, True)
             Put_Bit(Status, DRQ, True)
@@ -283,7 +283,7 @@ Public Module WD1793
                 Put_Bit(Status, TRACK_00, (R_Track = 0))
                 Put_Bit(Status, DRQ, True)
             Else
-                Actual_Commande = &H0
+                Actual_Commande = _ERROR
                 Status = &H0
                 Put_Bit(Status, SEEK_ERROR, True)
                 Put_Bit(Status, DRQ, True)
@@ -297,7 +297,7 @@ Public Module WD1793
                 Put_Bit(Status, TRACK_00, (R_Track = 0))
                 Put_Bit(Status, DRQ, True)
             Else
-                Actual_Commande = &H0
+                Actual_Commande = _ERROR
                 Status = &H0
                 Put_Bit(Status, SEEK_ERROR, True)
                 Put_Bit(Status, DRQ, True)
@@ -322,7 +322,7 @@ Public Module WD1793
                 R_Track += 1
                 Flag = False
             Else
-                Actual_Commande = &H0
+                Actual_Commande = _ERROR
                 Flag = True
             End If
         Else
@@ -330,7 +330,7 @@ Public Module WD1793
                 R_Track -= 1
                 Flag = False
             Else
-                Actual_Commande = &H0
+                Actual_Commande = _ERROR
                 Flag = True
             End If
         End If
