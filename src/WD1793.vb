@@ -88,12 +88,12 @@ Public Module WD1793
 
         If State Then
 
-            Octet = CByte(Octet Or mask)
+            Octet = Octet Or mask
 
         Else
 
             mask = Not mask
-            Octet = CByte(Octet And mask)
+            Octet = Octet And mask
 
         End If
 
