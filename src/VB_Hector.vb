@@ -29,8 +29,8 @@ Public Class Imprimante
         Sauve_Fichier.Filter = "Impression Hector (*.TXT)|*.TXT"
         Sauve_Fichier.Title = "Choisir un nom de fichier pour enregistrer le listing"
         Result = CInt(Sauve_Fichier.ShowDialog())
-        ' 2 is DialogResult.Cancel, and an empty name also aborts.
-        If Len(Sauve_Fichier.FileName) = 0 Or Result = 2 Then
+        ' An empty name also aborts.
+        If Len(Sauve_Fichier.FileName) = 0 Or Result = DialogResult.Cancel Then
             Exit Sub
         End If
         Dim Fichier_info As New IO.FileInfo(Sauve_Fichier.FileName)
