@@ -318,9 +318,9 @@ Public Class hmd_Main
         Dim Lon0 As Byte
         Dim Lon1 As Byte
         Dim Val0 As Byte
-        Dim Lon_Bloc As Integer
+        Dim Adr_Bloc As Integer
         Dim Flag_vidage As Boolean
-        Dim Adr_Col As Integer
+        Dim Lon_Reste As Integer
         Flag_video = False
         Flag_vidage = False
 
@@ -354,14 +354,14 @@ Public Class hmd_Main
                     Exit Sub
                 End If
                 Val0 = data(1)
-                Lon_Bloc = Adr0 + (256 * Adr1)
-                ' Lengths of 2048 and 2056 switch Flag_video on or off, and no DOL record is
+                Adr_Bloc = Adr0 + (256 * Adr1)
+                ' Addresses 2048 and 2056 switch Flag_video on or off, and no DOL record is
                 ' written for that header.
-                If Lon_Bloc = 2048 Then
+                If Adr_Bloc = 2048 Then
                     Flag_video = True
                     Flag_vidage = True
                 End If
-                If Lon_Bloc = 2056 Then
+                If Adr_Bloc = 2056 Then
                     Flag_video = False
                     Flag_vidage = True
                 End If
@@ -370,7 +370,7 @@ Public Class hmd_Main
                 If Flag_video And Not Flag_vidage Then
                     ' While Flag_video is set, addresses from 49152 upward use &HF7 (&HF8 for &HFF
                     ' headers) instead of &HF9 (&HFC).
-                    If Lon_Bloc >= 49152 Then
+                    If Adr_Bloc >= 49152 Then
                         Ecrit_DOL(&HF7, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                     Else
                         Ecrit_DOL(&HF9, Adr0, Adr1, Lon0, Lon1, Val0, 0)
@@ -395,13 +395,13 @@ Public Class hmd_Main
                 Adr1 = data(2)
                 Lon0 = data(3)
                 Lon1 = data(4)
-                Adr_Col = Lon0 + (256 * Lon1)
+                Lon_Reste = Lon0 + (256 * Lon1)
                 Val0 = 0
-                Lon_Bloc = Adr0 + (256 * Adr1)
-                Add_Com(Caractere_hex4(Adr_Col))
+                Adr_Bloc = Adr0 + (256 * Adr1)
+                Add_Com(Caractere_hex4(Lon_Reste))
                 If Not Flag_video Then Ecrit_DOL(&HFC, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                 If Flag_video Then
-                    If Lon_Bloc >= 49152 Then
+                    If Adr_Bloc >= 49152 Then
                         Ecrit_DOL(&HF8, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                     Else
                         Ecrit_DOL(&HFC, Adr0, Adr1, Lon0, Lon1, Val0, 0)
@@ -414,9 +414,9 @@ Public Class hmd_Main
                     If Long_Bloc = 0 Then Long_Bloc = 256
                     Add_Com("-")
                     Add_Com(Caractere_hex(Long_Bloc))
-                    Adr_Col = Adr_Col - Long_Bloc
+                    Lon_Reste = Lon_Reste - Long_Bloc
                     Ecrit_DATA(Long_Bloc, data)
-                Loop Until Adr_Col <= 0
+                Loop Until Lon_Reste <= 0
             End If
 
         Loop Until longueurFichierK7 <= index_k7
