@@ -37,7 +37,7 @@ Public Class hmd_Main
         Return (Face * 512 * 9) + (Piste * 512 * 9 * 2) + ((Sector - 1) * 512) + (Octet)
     End Function
     Private Sub Affiche_data()
-        Dim Coun, count, i As Integer
+        Dim Premier_Octet, count, i As Integer
         Dim textHexa As String
         Dim textChar As String
         LblFicHMD.Text = hmd_name
@@ -78,11 +78,11 @@ Public Class hmd_Main
             ' offset 379 there. A first byte of 0 marks a free entry.
             For FIL_COUNT As Integer = 0 To 52
                 If (FIL_COUNT * 12) < 256 Then
-                    Coun = Entire_File(Position(faces, 0, 1, FIL_COUNT * 12))
+                    Premier_Octet = Entire_File(Position(faces, 0, 1, FIL_COUNT * 12))
                 Else
-                    Coun = Entire_File(Position(faces, 0, 2, (FIL_COUNT * 12) - 256))
+                    Premier_Octet = Entire_File(Position(faces, 0, 2, (FIL_COUNT * 12) - 256))
                 End If
-                If Coun <> 0 Then
+                If Premier_Octet <> 0 Then
                     For i = 0 To 10
                         If (FIL_COUNT * 12) + i < 256 Then
                             RichTextBox2.Text &= Caractere_char(Entire_File(Position(faces, 0, 1, FIL_COUNT * 12 + i)))
