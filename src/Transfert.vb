@@ -94,8 +94,8 @@ Public Class Transfert
 
         Dim Switch_bloc As Boolean
         Dim cpt_data As Integer
-        Dim lg_bloc, lg_synchro, cpt_bloc As Integer
-        Dim last_byte, cpt_fail As Byte
+        Dim lg_bloc, lg_synchro, cpt_octet As Integer
+        Dim last_byte, dernier_octet_prec As Byte
         Dim message As String
 
         ' Periods under 4 samples (about 0.09 ms) are refused before any file is opened.
@@ -173,7 +173,7 @@ Public Class Transfert
         While Not EOF(No_S)
             ' Counts bytes read, which keeps it within the progress bar Maximum of the file
             ' length.
-            cpt_bloc += 1
+            cpt_octet += 1
 
             ' Before each byte, keeps free at least two bytes of one-bits plus Lg_marge synchro
             ' periods; with defaults that is 40*16 + 1010*66 = 67300 samples. Any gap written
@@ -182,7 +182,7 @@ Public Class Transfert
                 largeur = largeur + 150000
                 ReDim Preserve data(largeur + 1)
 
-                ProgressBar1.Value = cpt_bloc
+                ProgressBar1.Value = cpt_octet
                 Application.DoEvents()
             End While
 
@@ -229,10 +229,10 @@ Public Class Transfert
             lg_bloc -= 1
             If lg_bloc = 0 Then
                 If Fixed_bloc = False Then
-                    ' cpt_fail still holds the last byte of the previous block here, because it is
-                    ' only updated after the gap below. So the FE gap follows the block after one
+                    ' dernier_octet_prec still holds the last byte of the previous block here, because
+                    ' it is only updated after the gap below. So the FE gap follows the block after one
                     ' that ended with 254 (&HFE). The first block sees 0.
-                    If cpt_fail = 254 Then
+                    If dernier_octet_prec = 254 Then
                         lg_synchro = Lg_trap_synchro_BF
                     Else
                         lg_synchro = Lg_trap_synchro_B
@@ -251,7 +251,7 @@ Public Class Transfert
                         Remplir_bit(BSY)
                     Next
                     Switch_bloc = False
-                    cpt_fail = last_byte
+                    dernier_octet_prec = last_byte
                 End If
             End If
 
