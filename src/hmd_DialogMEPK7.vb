@@ -10,13 +10,13 @@ Public Class hmd_DialogMEPK7
         Me.Close()
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextNom.TextChanged
+    Private Sub TextNom_TextChanged(sender As Object, e As EventArgs) Handles TextNom.TextChanged
         If TextNom.Text.Length > 8 Then TextNom.Text = Microsoft.VisualBasic.Right(TextNom.Text, 8)
     End Sub
     Private Sub TextExt_TextChanged(sender As Object, e As EventArgs) Handles TextExt.TextChanged
         If TextExt.Text.Length > 3 Then TextExt.Text = Microsoft.VisualBasic.Right(TextExt.Text, 3)
     End Sub
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioFace0.CheckedChanged
+    Private Sub RadioFace0_CheckedChanged(sender As Object, e As EventArgs) Handles RadioFace0.CheckedChanged
         ' Each side's handler sets the other; the echoed write leaves this one unchanged, so the
         ' chain ends.
         RadioFace1.Checked = (Not RadioFace0.Checked)

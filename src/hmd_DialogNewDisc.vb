@@ -10,7 +10,7 @@ Public Class hmd_DialogNewDisc
         Me.Close()
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBoxF0.TextChanged
+    Private Sub TextBoxF0_TextChanged(sender As Object, e As EventArgs) Handles TextBoxF0.TextChanged
         ' Each edit to side 0 overwrites side 1's name; a side 1 edit lasts only until side 0
         ' changes again.
         Me.TextBoxF1.Text = Me.TextBoxF0.Text

@@ -1,6 +1,6 @@
 Public Class hmd_Main
 
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles ButtonQuit.Click
+    Private Sub ButtonQuit_Click(sender As Object, e As System.EventArgs) Handles ButtonQuit.Click
         ' Closing ends the dialog; under Mono, hiding it would leave the main window disabled.
         Me.Close()
     End Sub
