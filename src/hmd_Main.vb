@@ -123,9 +123,8 @@ Public Class hmd_Main
         If openFileDialogueHMD.ShowDialog() <> DialogResult.OK Then Exit Sub
         hmd_name = openFileDialogueHMD.FileName
         FileOpen(1, hmd_name, OpenMode.Binary, OpenAccess.Read)
-        Dim long_fic As Long = FileLen(hmd_name)
         ' The array takes the file's own length, not the 645120 bytes of a new image.
-        ReDim Entire_File(long_fic - 1)
+        ReDim Entire_File(FileLen(hmd_name) - 1)
         FileGet(1, Entire_File)
         FileClose(1)
         Affiche_data()
@@ -172,13 +171,11 @@ Public Class hmd_Main
 
         Dim i, count As Integer
         Dim adr, List, Col_character As String
-        Dim FIC As System.IO.FileInfo
 
         openFileDialogueHMD.Filter = "Fichier cassette| *.k7;*.K7"
         openFileDialogueHMD.FileName = "basic3x_hrx.k7"
         If openFileDialogueHMD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            FIC = New System.IO.FileInfo(openFileDialogueHMD.FileName)
-            longueurFichierK7 = FIC.Length
+            longueurFichierK7 = New System.IO.FileInfo(openFileDialogueHMD.FileName).Length
             ReDim K7(longueurFichierK7 - 1)
             FileOpen(1, openFileDialogueHMD.FileName, OpenMode.Binary, OpenAccess.Read)
             FileGet(1, K7)
