@@ -1,6 +1,6 @@
 Public Class hmd_Main
 
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles ButtonQuit.Click
+    Private Sub ButtonQuit_Click(sender As Object, e As System.EventArgs) Handles ButtonQuit.Click
         ' Closing ends the dialog; under Mono, hiding it would leave the main window disabled.
         Me.Close()
     End Sub
@@ -37,7 +37,7 @@ Public Class hmd_Main
         Return (Face * 512 * 9) + (Piste * 512 * 9 * 2) + ((Sector - 1) * 512) + (Octet)
     End Function
     Private Sub Affiche_data()
-        Dim Coun, count, i As Integer
+        Dim Premier_Octet, count, i As Integer
         Dim textHexa As String
         Dim textChar As String
         LblFicHMD.Text = hmd_name
@@ -78,11 +78,11 @@ Public Class hmd_Main
             ' offset 379 there. A first byte of 0 marks a free entry.
             For FIL_COUNT As Integer = 0 To 52
                 If (FIL_COUNT * 12) < 256 Then
-                    Coun = Entire_File(Position(faces, 0, 1, FIL_COUNT * 12))
+                    Premier_Octet = Entire_File(Position(faces, 0, 1, FIL_COUNT * 12))
                 Else
-                    Coun = Entire_File(Position(faces, 0, 2, (FIL_COUNT * 12) - 256))
+                    Premier_Octet = Entire_File(Position(faces, 0, 2, (FIL_COUNT * 12) - 256))
                 End If
-                If Coun <> 0 Then
+                If Premier_Octet <> 0 Then
                     For i = 0 To 10
                         If (FIL_COUNT * 12) + i < 256 Then
                             RichTextBox2.Text &= Caractere_char(Entire_File(Position(faces, 0, 1, FIL_COUNT * 12 + i)))
@@ -123,9 +123,8 @@ Public Class hmd_Main
         If openFileDialogueHMD.ShowDialog() <> DialogResult.OK Then Exit Sub
         hmd_name = openFileDialogueHMD.FileName
         FileOpen(1, hmd_name, OpenMode.Binary, OpenAccess.Read)
-        Dim long_fic As Long = FileLen(hmd_name)
         ' The array takes the file's own length, not the 645120 bytes of a new image.
-        ReDim Entire_File(long_fic - 1)
+        ReDim Entire_File(FileLen(hmd_name) - 1)
         FileGet(1, Entire_File)
         FileClose(1)
         Affiche_data()
@@ -172,13 +171,11 @@ Public Class hmd_Main
 
         Dim i, count As Integer
         Dim adr, List, Col_character As String
-        Dim FIC As System.IO.FileInfo
 
         openFileDialogueHMD.Filter = "Fichier cassette| *.k7;*.K7"
         openFileDialogueHMD.FileName = "basic3x_hrx.k7"
         If openFileDialogueHMD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            FIC = New System.IO.FileInfo(openFileDialogueHMD.FileName)
-            longueurFichierK7 = FIC.Length
+            longueurFichierK7 = New System.IO.FileInfo(openFileDialogueHMD.FileName).Length
             ReDim K7(longueurFichierK7 - 1)
             FileOpen(1, openFileDialogueHMD.FileName, OpenMode.Binary, OpenAccess.Read)
             FileGet(1, K7)
@@ -318,9 +315,9 @@ Public Class hmd_Main
         Dim Lon0 As Byte
         Dim Lon1 As Byte
         Dim Val0 As Byte
-        Dim Lon_Bloc As Integer
+        Dim Adr_Bloc As Integer
         Dim Flag_vidage As Boolean
-        Dim Adr_Col As Integer
+        Dim Lon_Reste As Integer
         Flag_video = False
         Flag_vidage = False
 
@@ -354,14 +351,14 @@ Public Class hmd_Main
                     Exit Sub
                 End If
                 Val0 = data(1)
-                Lon_Bloc = Adr0 + (256 * Adr1)
-                ' Lengths of 2048 and 2056 switch Flag_video on or off, and no DOL record is
+                Adr_Bloc = Adr0 + (256 * Adr1)
+                ' Addresses 2048 and 2056 switch Flag_video on or off, and no DOL record is
                 ' written for that header.
-                If Lon_Bloc = 2048 Then
+                If Adr_Bloc = 2048 Then
                     Flag_video = True
                     Flag_vidage = True
                 End If
-                If Lon_Bloc = 2056 Then
+                If Adr_Bloc = 2056 Then
                     Flag_video = False
                     Flag_vidage = True
                 End If
@@ -370,7 +367,7 @@ Public Class hmd_Main
                 If Flag_video And Not Flag_vidage Then
                     ' While Flag_video is set, addresses from 49152 upward use &HF7 (&HF8 for &HFF
                     ' headers) instead of &HF9 (&HFC).
-                    If Lon_Bloc >= 49152 Then
+                    If Adr_Bloc >= 49152 Then
                         Ecrit_DOL(&HF7, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                     Else
                         Ecrit_DOL(&HF9, Adr0, Adr1, Lon0, Lon1, Val0, 0)
@@ -395,13 +392,13 @@ Public Class hmd_Main
                 Adr1 = data(2)
                 Lon0 = data(3)
                 Lon1 = data(4)
-                Adr_Col = Lon0 + (256 * Lon1)
+                Lon_Reste = Lon0 + (256 * Lon1)
                 Val0 = 0
-                Lon_Bloc = Adr0 + (256 * Adr1)
-                Add_Com(Caractere_hex4(Adr_Col))
+                Adr_Bloc = Adr0 + (256 * Adr1)
+                Add_Com(Caractere_hex4(Lon_Reste))
                 If Not Flag_video Then Ecrit_DOL(&HFC, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                 If Flag_video Then
-                    If Lon_Bloc >= 49152 Then
+                    If Adr_Bloc >= 49152 Then
                         Ecrit_DOL(&HF8, Adr0, Adr1, Lon0, Lon1, Val0, 0)
                     Else
                         Ecrit_DOL(&HFC, Adr0, Adr1, Lon0, Lon1, Val0, 0)
@@ -414,9 +411,9 @@ Public Class hmd_Main
                     If Long_Bloc = 0 Then Long_Bloc = 256
                     Add_Com("-")
                     Add_Com(Caractere_hex(Long_Bloc))
-                    Adr_Col = Adr_Col - Long_Bloc
+                    Lon_Reste = Lon_Reste - Long_Bloc
                     Ecrit_DATA(Long_Bloc, data)
-                Loop Until Adr_Col <= 0
+                Loop Until Lon_Reste <= 0
             End If
 
         Loop Until longueurFichierK7 <= index_k7
