@@ -135,20 +135,20 @@ Public Class Convertisseur
         Dim Out, Octet_Write, Octet_Diff As Integer
         Dim Flag As Boolean
         Dim Tampon_Couleur(3) As Coul
-        Dim couleur_min As Integer
-        Dim couleur_max As Integer
-        Dim Noir_Blanc As Integer
+        Dim Seuil_Fragmentation As Integer
+        Dim Ecart_Max As Integer
+        Dim Seuil_Remplissage As Integer
 
         Dim Compteur_Total As Long = 0
-        Dim Compteur_Min As Long = 0
-        Dim Compteur_Max As Long = 0
+        Dim Compteur_Frag As Long = 0
+        Dim Image_Frag As Long = 0
 
         Flag_Son = CheckSon.Checked
         ' With sound mixed in, tags stay below 64. Without sound they may reach 255.
         If Not Flag_Son Then
-            couleur_max = 64
+            Ecart_Max = 64
         Else
-            couleur_max = 256
+            Ecart_Max = 256
         End If
 
         If Name_Hec = "" And Not Flag_Son Then
@@ -204,8 +204,8 @@ Public Class Convertisseur
             Out = 0
         End If
 
-        couleur_min = NumericFrag.Value
-        Noir_Blanc = NumericRemp.Value
+        Seuil_Fragmentation = NumericFrag.Value
+        Seuil_Remplissage = NumericRemp.Value
         ' True only for the first frame: every block is then sent, whatever Old holds.
         Flag = True
         For i = 0 To 3
@@ -374,10 +374,10 @@ Public Class Convertisseur
                             Octet_Write = 49152 + (X / 4) + (Y * 64) '110000000000000 = 49152   %100000000000000 = 16384
                         End If
                         Out = Octet_Write - Octet_Diff
-                        ' Short record: a tag of 1..couleur_max-1 giving the distance from the
+                        ' Short record: a tag of 1..Ecart_Max-1 giving the distance from the
                         ' previous record's last block. For example, with Octet_Diff 49282 and a
                         ' changed block at 49285, Out = 3.
-                        If Out < couleur_max And Out > 0 Then
+                        If Out < Ecart_Max And Out > 0 Then
                             Push_Buffer(Out)
                             ' Four 2-bit palette indexes per byte, leftmost pixel in the low bits.
                             ' For example, indexes 1,2,3,0 pack to 0<<6 | 3<<4 | 2<<2 | 1 = 57.
@@ -435,13 +435,13 @@ Public Class Convertisseur
                 Next
 
 
-                If Y_Total >= couleur_min Then
+                If Y_Total >= Seuil_Fragmentation Then
                     If Y_Total > 0 Then
                         Y_Total -= 1
-                        ' Compteur_Max remembers the frame already counted, so a frame adds to
-                        ' Compteur_Min once however many rows pass the threshold.
-                        If Start <> Compteur_Max Then Compteur_Min += 1
-                        Compteur_Max = Start
+                        ' Image_Frag remembers the frame already counted, so a frame adds to
+                        ' Compteur_Frag once however many rows pass the threshold.
+                        If Start <> Image_Frag Then Compteur_Frag += 1
+                        Image_Frag = Start
                     Else
                         Y_Old = Y
                         Trace.AppendText("Image trop chargée à Y=" & Y.ToString & vbLf)
@@ -451,11 +451,11 @@ Public Class Convertisseur
 
             Next
 
-            If Y_Total < couleur_min Then Y_Old = 0
+            If Y_Total < Seuil_Fragmentation Then Y_Old = 0
             ' Volume_Pixel holds the block count of the frame before (set at the end of each
             ' pass). Four-byte records with a zero pixel byte are appended until it reaches
             ' NumericRemp. The first frame is never padded.
-            Do While Volume_Pixel < Noir_Blanc And Not (Flag) And Y_Old = 0
+            Do While Volume_Pixel < Seuil_Remplissage And Not (Flag) And Y_Old = 0
 
 
                 Volume_Pixel += 1
@@ -505,7 +505,7 @@ Public Class Convertisseur
 
         Label10.Visible = True
         Trace.AppendText("Nombre d'image comblées " & Compteur_Total & " sur " & Start & vbCrLf)
-        Trace.AppendText("Nombre d'image fragmentées " & Compteur_Min & " sur " & Start & vbCrLf)
+        Trace.AppendText("Nombre d'image fragmentées " & Compteur_Frag & " sur " & Start & vbCrLf)
     End Sub
 
 
@@ -968,11 +968,11 @@ Public Class Convertisseur
     End Sub
 
     Private Sub ButtonChange_Click(sender As Object, e As EventArgs) Handles ButtonChange.Click
-        Dim ltn As New OpenFileDialog
-        ltn.FileName = CheminFFMPEG
-        ltn.ShowDialog()
-        If IO.File.Exists(ltn.FileName) Then
-            CheminFFMPEG = ltn.FileName : LabelFFMPEG.Text = CheminFFMPEG
+        Dim ofd As New OpenFileDialog
+        ofd.FileName = CheminFFMPEG
+        ofd.ShowDialog()
+        If IO.File.Exists(ofd.FileName) Then
+            CheminFFMPEG = ofd.FileName : LabelFFMPEG.Text = CheminFFMPEG
         End If
     End Sub
 
@@ -988,30 +988,30 @@ Public Class Convertisseur
         End If
     End Sub
 
-    Private Sub UncheckAll()
+    Private Sub Cache_Param()
         NumericScie.Visible = False : NumericDamp.Visible = False : TrackDi.Visible = False : LabelDi.Visible = False
     End Sub
 
     Private Sub RadioBase_CheckedChanged(sender As Object, e As EventArgs) Handles RadioBase.CheckedChanged
-        UncheckAll() : Type_enco = Encodage.BASE
+        Cache_Param() : Type_enco = Encodage.BASE
 
     End Sub
 
     Private Sub RadioSAM_CheckedChanged(sender As Object, e As EventArgs) Handles RadioSAM.CheckedChanged
-        UncheckAll() : Type_enco = Encodage.SAM : TrackDi.Visible = True : LabelDi.Visible = True : LabelDi.Text = TrackDi.Value & " %"
+        Cache_Param() : Type_enco = Encodage.SAM : TrackDi.Visible = True : LabelDi.Visible = True : LabelDi.Text = TrackDi.Value & " %"
     End Sub
 
     Private Sub RadioDamp_CheckedChanged(sender As Object, e As EventArgs) Handles RadioDamp.CheckedChanged
-        UncheckAll() : Type_enco = Encodage.DAMP : NumericDamp.Visible = True
+        Cache_Param() : Type_enco = Encodage.DAMP : NumericDamp.Visible = True
 
     End Sub
 
     Private Sub RadioScie_CheckedChanged(sender As Object, e As EventArgs) Handles RadioScie.CheckedChanged
-        UncheckAll() : Type_enco = Encodage.SCIE : NumericScie.Visible = True
+        Cache_Param() : Type_enco = Encodage.SCIE : NumericScie.Visible = True
     End Sub
 
     Private Sub RadioSD_CheckedChanged(sender As Object, e As EventArgs) Handles RadioSD.CheckedChanged
-        UncheckAll() : Type_enco = Encodage.SD
+        Cache_Param() : Type_enco = Encodage.SD
     End Sub
 
 End Class
