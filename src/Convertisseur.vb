@@ -312,10 +312,9 @@ Public Class Convertisseur
                     If Palette(3).V <> 0 Then Coul4 = Coul4 + 2
                     If Palette(3).B <> 0 Then Coul4 = Coul4 + 4
 
-                    Dim coucou As Byte = 0
                     ' Two 4-byte records with tag 0 keep the stream in step with the 4-byte sound
                     ' pass: [0,16,0,colours 0 and 2] and [0,24,0,colours 1 and 3].
-                    Push_Buffer(coucou)
+                    Push_Buffer(0)
                     Octet_Write = 4096
                     Octet_Diff = Octet_Write
                     Push_Buffer((Octet_Write And &HFF00) >> 8)
