@@ -181,7 +181,7 @@ Public Class SpriteEditor
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonExit.Click
+    Private Sub ButtonExit_Click(sender As Object, e As EventArgs) Handles ButtonExit.Click
         Me.Close()
     End Sub
 
@@ -398,12 +398,12 @@ Public Class SpriteEditor
     Private Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
         Dim filePath As String
         ' Ouvrir une boîte de dialogue pour choisir le fichier de sauvegarde
-        Dim openFileDialog As New SaveFileDialog()
-        openFileDialog.Title = "Sélectionner un fichier"
-        openFileDialog.Filter = "Fichiers Sprite|*.spr|Tous les fichiers|*.*"  ' Filtre d'extensions possibles
+        Dim saveFileDialog As New SaveFileDialog()
+        saveFileDialog.Title = "Sélectionner un fichier"
+        saveFileDialog.Filter = "Fichiers Sprite|*.spr|Tous les fichiers|*.*"  ' Filtre d'extensions possibles
 
-        If openFileDialog.ShowDialog() = DialogResult.OK Then
-            filePath = openFileDialog.FileName ' Récupérer le chemin complet
+        If saveFileDialog.ShowDialog() = DialogResult.OK Then
+            filePath = saveFileDialog.FileName ' Récupérer le chemin complet
 
             ' Sauvegarder le tableau de manière binaire
             Using fs As New IO.FileStream(filePath, IO.FileMode.Create)
@@ -433,12 +433,12 @@ Public Class SpriteEditor
             ' Charger le tableau de manière binaire
             Using fs As New IO.FileStream(filePath, IO.FileMode.Open)
                 If fs.Length < 4356 Then MsgBox("Ce fichier n'est pas un sprite !") : Exit Sub
-                Using bw As New IO.BinaryReader(fs)
+                Using br As New IO.BinaryReader(fs)
                     ' This reads exactly the layout written by ButtonSave. The cells are shown
                     ' with the current XMax and YMax, whatever size the file was saved at.
                     For lig As Integer = 0 To 32
                         For col As Integer = 0 To 32
-                            Couleur(lig, col) = bw.ReadInt32 And 3  ' Lire chaque valeur binaire du fichier
+                            Couleur(lig, col) = br.ReadInt32 And 3  ' Lire chaque valeur binaire du fichier
                         Next
                     Next
                 End Using
