@@ -18,23 +18,23 @@ Public Class Trans_Txt_For
     ''' Writes the text file NomFichier as Forth screens into the .FOR file of the same name.
     ''' </summary>
     Friend Sub Traduit(ByVal NomFichier As String)
-        Dim Ligne, Chaine_temp, Mot_Sortie As String
+        Dim Ligne, Chaine_temp, Nom_Sortie As String
         Dim Lg, pt, holdlg As Integer
-        Dim Commentaire, Texte As Boolean
+        Dim Definition, Interprete As Boolean
         Dim srm As StreamReader
         Dim swm As StreamWriter
         Dim place As Integer
         Dim Ecran As Integer
 
-        Mot_Sortie = Microsoft.VisualBasic.Left(NomFichier, NomFichier.LastIndexOf("."))
-        Mot_Sortie = Mot_Sortie + ".FOR"
+        Nom_Sortie = Microsoft.VisualBasic.Left(NomFichier, NomFichier.LastIndexOf("."))
+        Nom_Sortie = Nom_Sortie + ".FOR"
 
         srm = New StreamReader(NomFichier)
-        swm = New StreamWriter(Mot_Sortie)
+        swm = New StreamWriter(Nom_Sortie)
         Ecran = 1
         place = 1
-        Commentaire = False
-        Texte = False
+        Definition = False
+        Interprete = False
         swm.Write(Microsoft.VisualBasic.Left("Ecran No " & Ecran & Microsoft.VisualBasic.Space(20), 24))
         RichTextBoxFor.Text = RichTextBoxFor.Text & Microsoft.VisualBasic.Left("Ecran No " & Ecran & Microsoft.VisualBasic.Space(38), 24) & vbCrLf
         Chaine_temp = ""
@@ -60,7 +60,7 @@ Public Class Trans_Txt_For
             ' place is the next free row. Once past row 19 the screen is closed with a carry-on
             ' marker before this line is written, so a screen holds 19 or 20 rows.
             If place > 19 Then
-                If Commentaire And Not Texte Then
+                If Definition And Not Interprete Then
                     ' Inside a colon definition --> must run in interpret mode, so it is wrapped
                     ' in "[" and the next screen resumes compiling with "] ". At place 20 this is
                     ' 70 spaces plus " [ -->", 76 chars.
@@ -77,7 +77,7 @@ Public Class Trans_Txt_For
             End If
 
             ' This matches the "[ -->" condition, which never applies to the first screen.
-            If place = 1 And Commentaire And Ecran <> 1 And Not Texte Then
+            If place = 1 And Definition And Ecran <> 1 And Not Interprete Then
                 Ligne = "] " & Ligne
                 Lg = Lg + 2
                 pt = Math.Ceiling(Lg / 38) * 38
@@ -96,26 +96,26 @@ Public Class Trans_Txt_For
                 For pt = 0 To Lg - 1
                     Select Case Ligne(pt)
                         Case Is = ":"
-                            If Commentaire Then
+                            If Definition Then
 
                             Else
-                                Commentaire = True
+                                Definition = True
                             End If
                         Case Is = ";"
-                            If Commentaire Then
-                                Commentaire = False
+                            If Definition Then
+                                Definition = False
                             Else
 
                             End If
                         Case Is = "["
-                            If Texte Then
+                            If Interprete Then
 
                             Else
-                                Texte = True
+                                Interprete = True
                             End If
                         Case Is = "]"
-                            If Texte Then
-                                Texte = False
+                            If Interprete Then
+                                Interprete = False
                             Else
 
                             End If
@@ -134,10 +134,10 @@ Public Class Trans_Txt_For
         srm.Close()
         swm.Close()
         If MsgBox("Done !" & vbCrLf & " On la charge dans VBHector ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            MainForm.Magneto.Init_Cassette(Mot_Sortie)
-            MainForm.Nom_K7 = Mot_Sortie
-            MainForm.ToolStripStatus_K7.Text = "K7 : " & Path.GetFileName(Mot_Sortie) & " "
-            My.Settings.File_K7 = Mot_Sortie
+            MainForm.Magneto.Init_Cassette(Nom_Sortie)
+            MainForm.Nom_K7 = Nom_Sortie
+            MainForm.ToolStripStatus_K7.Text = "K7 : " & Path.GetFileName(Nom_Sortie) & " "
+            My.Settings.File_K7 = Nom_Sortie
         End If
 
     End Sub
