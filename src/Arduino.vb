@@ -57,7 +57,6 @@ Public Module Arduino
     ''' and 100 runs the command.
     ''' </summary>
     Sub OneCycle()
-        Dim LIGNE As String
         Select Case PAS
             Case 0
                 If Disc2_data_r_ready Then PAS += 1
@@ -90,17 +89,13 @@ Public Module Arduino
                     End If
                 End If
             Case 4 ' Saut de ligne
-                LIGNE = "  "
-                If Ecrit_Ligne(LIGNE) Then PAS += 1
+                If Ecrit_Ligne("  ") Then PAS += 1
             Case 5 ' Ecriture de la version
-                LIGNE = "JJ Cyvelix - veldeto    31/12/2015"
-                If Ecrit_Ligne(LIGNE) Then PAS += 1
+                If Ecrit_Ligne("JJ Cyvelix - veldeto    31/12/2015") Then PAS += 1
             Case 6
-                LIGNE = "Type 'HELP' for futher assistance"
-                If Ecrit_Ligne(LIGNE) Then PAS += 1
+                If Ecrit_Ligne("Type 'HELP' for futher assistance") Then PAS += 1
             Case 7
-                LIGNE = " " & vbCrLf & ">"
-                If Ecrit_Phrase(LIGNE) Then
+                If Ecrit_Phrase(" " & vbCrLf & ">") Then
                     PAS += 1
                     Commande = ""
                 End If
@@ -156,7 +151,6 @@ Public Module Arduino
     ''' </summary>
     Private Function LOAD() As Boolean    ' load file ADR
         Dim fini As Boolean = False
-        Dim ligne As String
         Static Adr As Integer
         Static AdrL, AdrH As Byte
         Static LngL, LngH As Byte
@@ -169,8 +163,7 @@ Public Module Arduino
                 AdrH = Adr >> 8
                 AdrL = Adr And &HFF
             Case 1
-                ligne = "File name : " & Param_Fonction(1)
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File name : " & Param_Fonction(1)) Then
                     Pas_Fonction += 1
                     Try
                         Fichier = FileIO.FileSystem.ReadAllBytes(Chemin_SD(Param_Fonction(1)))
@@ -187,8 +180,7 @@ Public Module Arduino
                     End Try
                 End If
             Case 2
-                ligne = "Adress to load (video): " & Hex(Adr)
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Adress to load (video): " & Hex(Adr)) Then Pas_Fonction += 1
             Case 3
                 Dim mess As Byte
                 ' The video form of each command is the memory one with &H80 added: 2/82, 3/83,
@@ -216,14 +208,12 @@ Public Module Arduino
                 Pas_Fonction += 1
                 fini = True
             Case 98
-                ligne = "File exist?"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
             Case 99
-                ligne = "Error file too big!"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Error file too big!") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
@@ -289,16 +279,12 @@ Public Module Arduino
                 Pas_Fonction = 0
                 fini = True
             Case 98
-                Dim ligne As String
-                ligne = "File exist?"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
             Case 99
-                Dim ligne As String
-                ligne = "Memory area too big!"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Memory area too big!") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
@@ -353,9 +339,7 @@ Public Module Arduino
                 Pas_Fonction += 1
                 Pointeur = 0
             Case 9  '  Lecture fichier DATA
-                Dim lingne As String
-                lingne = "Film name : " & Param_Fonction(1)
-                If Ecrit_Ligne(lingne) Then
+                If Ecrit_Ligne("Film name : " & Param_Fonction(1)) Then
                     Pas_Fonction += 1
                     Try
                         Bloc = FileIO.FileSystem.ReadAllBytes(Chemin_SD(Param_Fonction(1)))
@@ -422,9 +406,7 @@ Public Module Arduino
                         End If
                 End Select
             Case 13 ' Message sortie
-                Dim lingne As String
-                lingne = "Fin de la video!" & vbLf
-                If Ecrit_Ligne(lingne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Fin de la video!" & vbLf) Then Pas_Fonction += 1
             Case 14 ' fin 
                 Dim lingne As String
                 lingne = "Ceci est une demonstration, 'presque' a l'identique de la realite MAIS les " & " timing ne sont pas respectes !" & vbCrLf &
@@ -436,24 +418,18 @@ Public Module Arduino
                 End If
 
             Case 97   ' fichier player.bin existe?
-                Dim lingne As String
-                lingne = "File player.bin exist?"
-                If Ecrit_Ligne(lingne) Then
+                If Ecrit_Ligne("File player.bin exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
             Case 98 ' message fichier error
-                Dim lingne As String
-                lingne = "File exist?"
-                If Ecrit_Ligne(lingne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
 
             Case 99
-                Dim lingne As String
-                lingne = "Error file too big!"
-                If Ecrit_Ligne(lingne) Then
+                If Ecrit_Ligne("Error file too big!") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
@@ -471,11 +447,9 @@ Public Module Arduino
         Dim fini As Boolean = False
         Static fichier() As String
         Static slash As Boolean
-        Dim texte As String
         Select Case Pas_Fonction
             Case 0
-                texte = "Execution de la commande DIR"
-                If Ecrit_Ligne(texte) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Execution de la commande DIR") Then Pas_Fonction += 1
             Case 1
                 Try
                     fichier = System.IO.Directory.GetFileSystemEntries(Directory & Local_Dir, "*.*", System.IO.SearchOption.TopDirectoryOnly)
@@ -568,9 +542,7 @@ Public Module Arduino
                 Pas_Fonction += 1
                 Pointeur = 0
             Case 1
-                Dim ligne As String
-                ligne = "Type File name : " & Param_Fonction(1)
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Type File name : " & Param_Fonction(1)) Then
                     Pas_Fonction += 1
                     Try
                         Bloc = FileIO.FileSystem.ReadAllBytes(Chemin_SD(Param_Fonction(1)))
@@ -590,16 +562,12 @@ Public Module Arduino
                 Pas_Fonction += 1
                 fini = True
             Case 98
-                Dim ligne As String
-                ligne = "File exist?"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
             Case 99
-                Dim ligne As String
-                ligne = "Error file too big!"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Error file too big!") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
@@ -611,9 +579,7 @@ Public Module Arduino
         Dim fini As Boolean = False
         Select Case Pas_Fonction
             Case 0   'Commande inconue
-                Dim ligne As String
-                ligne = "Commande inconnue" & vbCrLf
-                If Ecrit_Phrase(ligne) Then Pas_Fonction += 1
+                If Ecrit_Phrase("Commande inconnue" & vbCrLf) Then Pas_Fonction += 1
             ' Pas_Fonction is left at 1 here; Analyse_Commande sets it back to 0 before the next
             ' command.
             Case 1
@@ -626,9 +592,7 @@ Public Module Arduino
         Dim fini As Boolean = False
         Select Case Pas_Fonction
             Case 0   'Erreur de syntaxe
-                Dim ligne As String
-                ligne = "Syntax Error" & vbCrLf
-                If Ecrit_Phrase(ligne) Then Pas_Fonction += 1
+                If Ecrit_Phrase("Syntax Error" & vbCrLf) Then Pas_Fonction += 1
             Case 1
                 fini = True
                 Pas_Fonction = 0
@@ -667,9 +631,7 @@ Public Module Arduino
         Static Donnee As Integer = 0
         Select Case Pas_Fonction
             Case 0
-                Dim ligne As String
-                ligne = "Execution de la commande CODE"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Execution de la commande CODE") Then Pas_Fonction += 1
             Case 1
                 Dim Adr As Integer = MainForm.Conv_Strg_To_Int(Param_Fonction(1))
                 AdrH = Adr >> 8
@@ -717,13 +679,9 @@ Public Module Arduino
         Select Case Pas_Fonction
             Case 0
                 If PVideo Then
-                    Dim ligne As String
-                    ligne = "Execution de la commande VPOKE"
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne("Execution de la commande VPOKE") Then Pas_Fonction += 1
                 Else
-                    Dim ligne As String
-                    ligne = "Execution de la commande POKE"
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne("Execution de la commande POKE") Then Pas_Fonction += 1
                 End If
             Case 1
                 Dim Adr As Integer = MainForm.Conv_Strg_To_Int(Param_Fonction(1))
@@ -759,13 +717,9 @@ Public Module Arduino
         Select Case Pas_Fonction
             Case 0
                 If PVideo Then
-                    Dim ligne As String
-                    ligne = "Execution de la commande VPEEK"
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne("Execution de la commande VPEEK") Then Pas_Fonction += 1
                 Else
-                    Dim ligne As String
-                    ligne = "Execution de la commande PEEK"
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne("Execution de la commande PEEK") Then Pas_Fonction += 1
                 End If
             Case 1
                 Donnee = MainForm.Conv_Strg_To_Int(Param_Fonction(1))
@@ -783,14 +737,11 @@ Public Module Arduino
             Case 5
                 If Lit_Octet(Octet) Then Pas_Fonction += 1
             Case 6
-                Dim ligne As String
                 If PVideo Then
                     ' Hex gives no leading zeros, so PEEK 4200 returning 5 shows " PEEK(4200) =5".
-                    ligne = " VPEEK(" & Hex(Donnee) & ") =" & Hex(Octet)
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne(" VPEEK(" & Hex(Donnee) & ") =" & Hex(Octet)) Then Pas_Fonction += 1
                 Else
-                    ligne = " PEEK(" & Hex(Donnee) & ") =" & Hex(Octet)
-                    If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                    If Ecrit_Ligne(" PEEK(" & Hex(Donnee) & ") =" & Hex(Octet)) Then Pas_Fonction += 1
                 End If
             Case 7
                 Pas_Fonction = 0
@@ -808,93 +759,51 @@ Public Module Arduino
         Dim Octet As Byte
         Select Case Pas_Fonction
             Case 0
-                Dim ligne As String
-                ligne = "Available commands are:"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Available commands are:") Then Pas_Fonction += 1
             Case 1
                 If Pen(3) Then Pas_Fonction += 1 'blue
             Case 2
-                Dim ligne As String
-                ligne = "POKE ADR VAL  : write VAL at ADR"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("POKE ADR VAL  : write VAL at ADR") Then Pas_Fonction += 1
             Case 3
-                Dim ligne As String
-                ligne = "VPOKE ADR VAL : write video page"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("VPOKE ADR VAL : write video page") Then Pas_Fonction += 1
             Case 4
-                Dim ligne As String
-                ligne = "PEEK ADR      : Read memory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("PEEK ADR      : Read memory") Then Pas_Fonction += 1
             Case 5
-                Dim ligne As String
-                ligne = "VPEEK ADR     : Read video memory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("VPEEK ADR     : Read video memory") Then Pas_Fonction += 1
             Case 6
-                Dim ligne As String
-                ligne = "LOAD file AD  : load file>memory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("LOAD file AD  : load file>memory") Then Pas_Fonction += 1
             Case 7
-                Dim ligne As String
-                ligne = "VLOAD file ADR: file>video memory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("VLOAD file ADR: file>video memory") Then Pas_Fonction += 1
             Case 8
-                Dim ligne As String
-                ligne = "SAVE file Adr Len : save memory>file"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("SAVE file Adr Len : save memory>file") Then Pas_Fonction += 1
             Case 9
-                Dim ligne As String
-                ligne = "VSAVE file ADR Len: >video memory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("VSAVE file ADR Len: >video memory") Then Pas_Fonction += 1
             Case 10
-                Dim ligne As String
-                ligne = "TYPE file     : Display file"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("TYPE file     : Display file") Then Pas_Fonction += 1
             Case 11
-                Dim ligne As String
-                ligne = "DIR           : List current directory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("DIR           : List current directory") Then Pas_Fonction += 1
             Case 12
-                Dim ligne As String
-                ligne = "CD nnnn       : enter in directory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("CD nnnn       : enter in directory") Then Pas_Fonction += 1
             Case 13
-                Dim ligne As String
-                ligne = "CD..          : up directory"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("CD..          : up directory") Then Pas_Fonction += 1
             Case 14
-                Dim ligne As String
-                ligne = "DEL           : delete file"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("DEL           : delete file") Then Pas_Fonction += 1
             Case 15
-                Dim ligne As String
-                ligne = "GO  ADR       : Launch at ADR"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("GO  ADR       : Launch at ADR") Then Pas_Fonction += 1
             Case 16
-                Dim ligne As String
-                ligne = "CLS           : Clear The Screen"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("CLS           : Clear The Screen") Then Pas_Fonction += 1
             Case 17
-                Dim ligne As String
-                ligne = "RESET         : RESET Hector"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("RESET         : RESET Hector") Then Pas_Fonction += 1
             Case 18
-                Dim ligne As String
-                ligne = "HELP          : Here we are!"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("HELP          : Here we are!") Then Pas_Fonction += 1
             Case 19
-                Dim ligne As String
-                ligne = " All data in hexa!"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne(" All data in hexa!") Then Pas_Fonction += 1
             Case 20
                 If Pen(1) Then Pas_Fonction += 1
             Case 21
-                Dim ligne As String
-                ligne = "Example" & vbCrLf & "LOAD B3X 4200 adress are always 4200"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("Example" & vbCrLf & "LOAD B3X 4200 adress are always 4200") Then Pas_Fonction += 1
             Case 22
-                Dim ligne As String
-                ligne = "Press any key..."
-                If Ecrit_Phrase(ligne) Then
+                If Ecrit_Phrase("Press any key...") Then
                     Pas_Fonction += 1
                 End If
             Case 23
@@ -904,45 +813,29 @@ Public Module Arduino
             Case 24
                 If Pen(3) Then Pas_Fonction += 1
             Case 25
-                Dim ligne As String
-                ligne = vbCrLf & "VIDEO  xxx.vid : " & vbCrLf & "    play video file with sound"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne(vbCrLf & "VIDEO  xxx.vid : " & vbCrLf & "    play video file with sound") Then Pas_Fonction += 1
             Case 26
-                Dim ligne As String
-                ligne = vbCrLf & "VIDEOM xxx.vid : " & vbCrLf & "     play video file without sound"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne(vbCrLf & "VIDEOM xxx.vid : " & vbCrLf & "     play video file without sound") Then Pas_Fonction += 1
             Case 27
                 If Pen(1) Then Pas_Fonction += 1
             Case 28
-                Dim ligne As String
-                ligne = " ->Example"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne(" ->Example") Then Pas_Fonction += 1
             Case 29
-                Dim ligne As String
-                ligne = "VIDEO BICHE.VID "
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("VIDEO BICHE.VID ") Then Pas_Fonction += 1
             Case 30
                 If Pen(3) Then Pas_Fonction += 1
             Case 31
-                Dim ligne As String
-                ligne = "play xxx.snd : play sound file"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("play xxx.snd : play sound file") Then Pas_Fonction += 1
             Case 32
                 If Pen(1) Then Pas_Fonction += 1
             Case 33
-                Dim ligne As String
-                ligne = " ->Example"
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne(" ->Example") Then Pas_Fonction += 1
             Case 34
-                Dim ligne As String
-                ligne = "PLAY LEJ.SND "
-                If Ecrit_Ligne(ligne) Then Pas_Fonction += 1
+                If Ecrit_Ligne("PLAY LEJ.SND ") Then Pas_Fonction += 1
             Case 35
                 If Pen(2) Then Pas_Fonction += 1
             Case 36
-                Dim ligne As String
-                ligne = vbCrLf & "Have FUN !!! " & vbCrLf & "VeldeTo"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne(vbCrLf & "Have FUN !!! " & vbCrLf & "VeldeTo") Then
                     fini = True
                     Pas_Fonction = 0
                 End If
@@ -980,9 +873,7 @@ Public Module Arduino
         Static v As String
         Select Case Pas_Fonction
             Case 0
-                Dim ligne As String
-                ligne = "Execution de la commande PLAY : " & vbCrLf & "File name : " & Param_Fonction(1)
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Execution de la commande PLAY : " & vbCrLf & "File name : " & Param_Fonction(1)) Then
                     Pointeur = 0
                     Pas_Fonction += 1
                     Try
@@ -1048,16 +939,12 @@ Public Module Arduino
                 Compteur = 0
                 fini = True
             Case 98
-                Dim ligne As String
-                ligne = "File exist?"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
             Case 99
-                Dim ligne As String
-                ligne = "Error file too big!"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("Error file too big!") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
@@ -1084,9 +971,7 @@ Public Module Arduino
             Case 1
                 fini = True
             Case 98
-                Dim ligne As String
-                ligne = "File exist?"
-                If Ecrit_Ligne(ligne) Then
+                If Ecrit_Ligne("File exist?") Then
                     Pas_Fonction = 0
                     fini = True
                 End If
