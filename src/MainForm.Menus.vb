@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Imaging
-Imports Hector.HectorDisplay
 Imports System.Text
 
 Partial Public Class MainForm
@@ -633,8 +632,8 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub SaisieTexteRapideToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaisieTexteLenteToolStripMenuItem.Click
-        ' Speed_Text is 4 while fast text entry is checked, and 2 otherwise.
+    Private Sub SaisieTexteLenteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaisieTexteLenteToolStripMenuItem.Click
+        ' Speed_Text is 4 while slow text entry is checked, and 2 otherwise.
         If SaisieTexteLenteToolStripMenuItem.Checked Then
             SaisieTexteLenteToolStripMenuItem.Checked = False
             Speed_Text = 2

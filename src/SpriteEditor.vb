@@ -58,7 +58,7 @@ Public Class SpriteEditor
 
 
     ' Gérer le survol d'un carré (pour changer sa couleur)
-    Private Sub PictureBox_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PictureBox_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)
         ' Vérifier quel carré a généré l'événement
         For lig As Integer = 0 To Carre.GetLength(0) - 1
             For col As Integer = 0 To Carre.GetLength(1) - 1
@@ -243,7 +243,7 @@ Public Class SpriteEditor
                 Me.Controls.Add(Carre(lig, col))                              ' Ajouter le carré à la fenêtre
 
                 ' Ajouter un gestionnaire de survol pour chaque carré
-                AddHandler Carre(lig, col).MouseEnter, AddressOf PictureBox_Click
+                AddHandler Carre(lig, col).MouseEnter, AddressOf PictureBox_MouseEnter
                 Carre(lig, col).Visible = True
                 Couleur(lig, col) = 0
             Next

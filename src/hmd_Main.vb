@@ -207,7 +207,7 @@ Public Class hmd_Main
         End If
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles ButtonNewHMD.Click
+    Private Sub ButtonNewHMD_Click(sender As System.Object, e As System.EventArgs) Handles ButtonNewHMD.Click
         Dim I As Integer
         Dim dialog As New hmd_DialogNewDisc
         If dialog.ShowDialog() = DialogResult.OK Then

@@ -130,7 +130,7 @@ Public Class OutilsTests
     Public Sub Disquette_HMD_creee_puis_K7_mise_en_place()
         Dim f As New H.hmd_Main
         Fixe(f, "Entire_File", New Byte(40 * 9216 - 1) {})   ' image plus courte ouverte avant (40 pistes)
-        Rep(DialogResult.OK, Sub() Appel(f, "Button2_Click"))   ' nouvelle disquette, noms FACE0/FACE1
+        Rep(DialogResult.OK, Sub() Appel(f, "ButtonNewHMD_Click"))   ' nouvelle disquette, noms FACE0/FACE1
         Assert.Contains("Nom disque: FACE0", f.RichTextBox2.Text)
         Dim k7 As Byte() = {5, 0, &H50, 3, 0, &HFF, 3, 1, 2, 3, 5, 0, &H50, 0, &H70, &HFD}
         Fixe(f, "K7", k7) : Fixe(f, "longueurFichierK7", CLng(k7.Length)) : Fixe(f, "Nom_Fic", "PROG    BIN")
@@ -150,8 +150,8 @@ Public Class OutilsTests
         f.ComboTaille.SelectedIndex = 0   ' 8x8
         Appel(f, "ButtonGo_Click")
         Dim c = CType(Membre(f, "Carre").GetValue(f), PictureBox(,))
-        f.RadioButton1.Checked = True : Appel(f, "PictureBox_Click", c(1, 1), EventArgs.Empty)
-        f.RadioButton3.Checked = True : Appel(f, "PictureBox_Click", c(8, 2), EventArgs.Empty)
+        f.RadioButton1.Checked = True : Appel(f, "PictureBox_MouseEnter", c(1, 1), EventArgs.Empty)
+        f.RadioButton3.Checked = True : Appel(f, "PictureBox_MouseEnter", c(8, 2), EventArgs.Empty)
         Assert.Equal(Color.Red.ToArgb(), c(1, 1).BackColor.ToArgb())
         f.RadioAsm.Checked = True : Appel(f, "ButtonGenere_Click_1")
         Assert.StartsWith(vbTab & "db 1, 0" & vbCrLf & vbTab & "db 0, 192" & vbCrLf, f.Result.Text)
